@@ -1,0 +1,4 @@
+namespace Telsano.PrintPreview
+{
+	public delegate void AwCurrentPageChangedEventHandler(object sender, AwGraphicsEventArgs e);
+}

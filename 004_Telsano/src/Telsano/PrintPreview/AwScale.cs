@@ -1,0 +1,9 @@
+namespace Telsano.PrintPreview
+{
+	public enum AwScale
+	{
+		Millimeter,
+		Inch,
+		Pixel
+	}
+}
