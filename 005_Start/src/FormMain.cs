@@ -840,7 +840,7 @@ namespace Start
 
 			try
 			{
-				Process.Start(Application.StartupPath + "\\" + _targetFileName);
+				Process.Start(Application.StartupPath + "\\" + _targetFileName + ".exe");
 			}
 			catch {}
 
