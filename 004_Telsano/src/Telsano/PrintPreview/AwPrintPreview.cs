@@ -787,9 +787,7 @@ namespace Telsano.PrintPreview
 						this.printDocument.DocumentName, "Print data files (*.prn)|*.prn|All files (*.*)|*.*");
 					if (fileName == "")
 						return;
-					Type printerSettingsType = typeof(PrinterSettings);
-					FieldInfo fieldOutputPort = printerSettingsType.GetField("outputPort", BindingFlags.NonPublic | BindingFlags.Instance);
-					fieldOutputPort.SetValue(this.printDocument.PrinterSettings, fileName);
+					this.printDocument.PrinterSettings.PrintFileName = fileName;
 				}
 				Cursor.Current = Cursors.WaitCursor;
 
