@@ -237,8 +237,8 @@ namespace PrintTB.Tests
 				PrintWith(preview, dialog =>
 				{
 					printer = Ui.Get<ComboBox>(dialog, "comboPrinterName").Text;
-					Assert.Equal("Ready", Ui.Get<Label>(dialog, "labelInfo1").Text);
-					Assert.NotEqual("", Ui.Get<Label>(dialog, "labelInfo3").Text);
+					Assert.Contains("PDF", Ui.Get<Label>(dialog, "labelInfo2").Text);
+					Assert.Equal("cups-pdf:/", Ui.Get<Label>(dialog, "labelInfo3").Text);
 					Range(dialog, "2", "3", 2, true);
 				});
 				Assert.Equal("PDF", printer);

@@ -850,9 +850,7 @@ namespace Telsano.PrintPreview
 					if (outputPort == "")
 						return;
 
-					System.Type t = typeof(PrinterSettings);
-					FieldInfo fi = t.GetField("outputPort", BindingFlags.NonPublic | BindingFlags.Instance);
-					fi.SetValue(this.printDocument.PrinterSettings, outputPort);
+					this.printDocument.PrinterSettings.PrintFileName = outputPort;
 				}
 
 				Cursor.Current = Cursors.WaitCursor;
