@@ -14,6 +14,13 @@ Namespace Telsano.PrintPreview
         Private _defaultWidth As Single
         Private _defaultHeight As Single
 
+        ' The size given here is also the default that ShouldSerialize*() and Reset*() compare with.
+        Public Sub New(ByVal width As Single, ByVal height As Single)
+            _sizeF = New SizeF(width, height)
+            _defaultWidth = width
+            _defaultHeight = height
+        End Sub
+
 #Region " Set / Get "
         ''' <summary>
         ''' Repaint makes the property grid redraw after an edit.

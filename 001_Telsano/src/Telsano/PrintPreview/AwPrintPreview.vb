@@ -441,11 +441,8 @@ Partial Public Class AwPrintPreview
 				If filePath = "" Then
 					Return
 				Else
-					' The chosen file path is written into the non-public outputPort field through
-					' reflection. This depends on that field name existing in PrinterSettings.
-					Dim t As Type = GetType(System.Drawing.Printing.PrinterSettings)
-					Dim fi As FieldInfo = t.GetField("outputPort", BindingFlags.NonPublic Or BindingFlags.Instance)
-					fi.SetValue(printDocument.PrinterSettings, filePath)
+					' The chosen file path becomes the file that the print is written to.
+					printDocument.PrinterSettings.PrintFileName = filePath
 				End If
 			End If
 			System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
