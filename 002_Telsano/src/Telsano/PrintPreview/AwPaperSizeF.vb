@@ -9,6 +9,13 @@ Namespace Telsano.PrintPreview
         Private _defaultWidth As Single
         Private _defaultHeight As Single
 
+        ' The size given here is also the default that ShouldSerializeWidth/Height compare with.
+        Public Sub New(ByVal width As Single, ByVal height As Single)
+            _sizeF = New SizeF(width, height)
+            _defaultWidth = width
+            _defaultHeight = height
+        End Sub
+
         <RefreshProperties(RefreshProperties.Repaint)> _
         Public Property Width() As Single
             Get

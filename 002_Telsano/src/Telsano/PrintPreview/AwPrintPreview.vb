@@ -327,17 +327,8 @@ Namespace Telsano.PrintPreview
 						Exit Sub
 					End If
 
-					' Setup outputPort with fieldInfo
-					Dim info As Reflection.FieldInfo
-					' This writes a non-public field of PrinterSettings by name so that output
-					' goes to the chosen file. GetField returns Nothing if the field does not
-					' exist.
-					Dim type As Type = GetType(Printing.PrinterSettings)
-					info = _
-					 type.GetField("outputPort", _
-					  System.Reflection.BindingFlags.NonPublic Or _
-					  System.Reflection.BindingFlags.Instance)
-					info.SetValue(printDocument.PrinterSettings, filename)
+					' Output goes to the chosen file.
+					printDocument.PrinterSettings.PrintFileName = filename
 				End If
 
 				Windows.Forms.Cursor.Current = Cursors.WaitCursor
@@ -1417,10 +1408,10 @@ Namespace Telsano.PrintPreview
 			Private Function getPrinterData(ByVal dataType As PrinterDataType) As Single
 				Dim pixelX As Integer = 0
 				Dim pixelY As Integer = 0
-				Dim physicalWidth As Integer = 0
-				Dim physicalHeight As Integer = 0
-				Dim physicalOffsetX As Integer = 0
-				Dim physicalOffsetY As Integer = 0
+				Dim width As Integer = 0
+				Dim height As Integer = 0
+				Dim offsetX As Integer = 0
+				Dim offsetY As Integer = 0
 
 				Dim MMINCH As Single = 25.4 ' mm/inch
 
@@ -1429,29 +1420,29 @@ Namespace Telsano.PrintPreview
 
 				pixelX = apiGetDeviceCaps(hdc, LOGPIXELSX)
 				pixelY = apiGetDeviceCaps(hdc, LOGPIXELSY)
-				physicalWidth = apiGetDeviceCaps(hdc, PHYSICALWIDTH)
-				physicalHeight = apiGetDeviceCaps(hdc, PHYSICALHEIGHT)
-				physicalOffsetX = apiGetDeviceCaps(hdc, PHYSICALOFFSETX)
-				physicalOffsetY = apiGetDeviceCaps(hdc, PHYSICALOFFSETY)
+				width = apiGetDeviceCaps(hdc, PHYSICALWIDTH)
+				height = apiGetDeviceCaps(hdc, PHYSICALHEIGHT)
+				offsetX = apiGetDeviceCaps(hdc, PHYSICALOFFSETX)
+				offsetY = apiGetDeviceCaps(hdc, PHYSICALOFFSETY)
 
 				apiDeleteDC(hdc)
 
 				Select Case dataType
 					Case PrinterDataType.PageWidth
 						' Unit is dot -> mm conversion 
-						Return physicalWidth * (MMINCH / pixelX)
+						Return width * (MMINCH / pixelX)
 
 					Case PrinterDataType.PageHeight
 						' Unit is dot -> mm conversion 
-						Return physicalHeight * (MMINCH / pixelY)
+						Return height * (MMINCH / pixelY)
 
 					Case PrinterDataType.PageOffsetX
 						' Unit is dot -> mm conversion 
-						Return physicalOffsetX * (MMINCH / pixelX)
+						Return offsetX * (MMINCH / pixelX)
 
 					Case PrinterDataType.PageOffsetY
 						' Unit is dot -> mm conversion 
-						Return physicalOffsetY * (MMINCH / pixelY)
+						Return offsetY * (MMINCH / pixelY)
 
 					Case Else
 						Return -1
