@@ -1,4 +1,3 @@
-Imports System.ComponentModel
 Imports System.IO
 Imports Telsano.PrintPreview
 Imports Xunit
@@ -7,7 +6,7 @@ Imports Xunit
 
 Namespace PrintTB.Tests
 
-    Public Class FormMainTests
+    Partial Public Class FormMainTests
 
         Private Shared Function Open() As FormMain
             Dim form As New FormMain()
@@ -19,16 +18,6 @@ Namespace PrintTB.Tests
         Private Shared Function Preview(ByVal form As FormMain) As AwPrintPreview
             Return Ui.Get(Of AwPrintPreview)(form, "awPrintPreview1")
         End Function
-
-        ''' <summary>Clicks a button of one of the control's three toolbars.</summary>
-        Private Shared Sub Click(ByVal preview As AwPrintPreview, ByVal button As String)
-            Dim places As New Dictionary(Of String, String) From {
-                {"First", "toolBar1 0"}, {"Previous", "toolBar1 1"}, {"Next", "toolBar2 0"}, {"Last", "toolBar2 1"},
-                {"Down", "toolBar2 3"}, {"Up", "toolBar3 0"}, {"Print", "toolBar3 2"}}
-            Dim place As String() = places(button).Split(" "c)
-            Dim bar As ToolBar = Ui.Get(Of ToolBar)(preview, place(0))
-            Ui.Call(preview, place(0) & "_ButtonClick", bar, New ToolBarButtonClickEventArgs(bar.Buttons(Integer.Parse(place(1)))))
-        End Sub
 
         ''' <summary>Collects the page numbers that the program draws while printing.</summary>
         Private Shared Function Printed(ByVal preview As AwPrintPreview) As List(Of Integer)
@@ -64,13 +53,12 @@ Namespace PrintTB.Tests
                 Assert.Equal(1, pv.PageNumber)
                 Assert.Equal("3", Ui.Get(Of Label)(pv, "labelPageCount").Text)
                 Assert.Equal("100", Ui.Get(Of TextBox)(pv, "textScale").Text)
-                Assert.Equal(7, Ui.Get(Of ImageList)(pv, "imageList").Images.Count)
                 Assert.NotNull(form.Icon)
             End Using
         End Sub
 
         <Fact>
-        Public Sub PageMovesByToolbarKeysAndPageBox()
+        Public Sub PageMovesByButtonsKeysAndPageBox()
             Using form As FormMain = Open()
                 Dim pv As AwPrintPreview = Preview(form)
                 Click(pv, "Next")
@@ -195,7 +183,7 @@ Namespace PrintTB.Tests
                 Dim page As PictureBox = Ui.Get(Of PictureBox)(pv, "picturePage")
                 Assert.Equal(Cursors.Default, page.Cursor)
 
-                Ui.Get(Of MenuItem)(form, "menuToolHandCursor").PerformClick()
+                ClickMenu(form, "menuToolHandCursor")
                 Assert.True(pv.HandCursorEnabled)
                 Dim openHand As Cursor = page.Cursor
                 Assert.NotEqual(Cursors.Default, openHand)
@@ -205,10 +193,10 @@ Namespace PrintTB.Tests
                 Ui.Call(pv, "picturePage_MouseUp", page, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))
                 Assert.Equal(openHand, page.Cursor)
 
-                Ui.Get(Of MenuItem)(form, "menuToolDefaultCursor").PerformClick()
+                ClickMenu(form, "menuToolDefaultCursor")
                 Assert.False(pv.HandCursorEnabled)
-                Assert.True(Ui.Get(Of MenuItem)(form, "menuToolDefaultCursor").Checked)
-                Assert.False(Ui.Get(Of MenuItem)(form, "menuToolHandCursor").Checked)
+                Assert.True(MenuChecked(form, "menuToolDefaultCursor"))
+                Assert.False(MenuChecked(form, "menuToolHandCursor"))
                 Assert.Equal(Cursors.Default, page.Cursor)
             End Using
         End Sub
@@ -310,7 +298,7 @@ Namespace PrintTB.Tests
 
         <Fact>
         Public Sub PrintToFileWritesTheChosenFile()
-            Dim file As String = Path.Combine(Path.GetTempPath(), "PrintTB_VB2002.prn")
+            Dim file As String = Path.Combine(Path.GetTempPath(), GetType(FormMain).Assembly.GetName().Name & ".prn")
             System.IO.File.Delete(file)
             Using form As FormMain = Open()
                 Dim pv As AwPrintPreview = Preview(form)
@@ -337,12 +325,12 @@ Namespace PrintTB.Tests
                                  Assert.NotNull(Ui.Get(Of PictureBox)(about, "pictureAppIcon").Image)
                                  Ui.Get(Of Button)(about, "buttonOk").PerformClick()
                              End Sub)
-                Ui.Get(Of MenuItem)(form, "menuHelpAbout").PerformClick()
+                ClickMenu(form, "menuHelpAbout")
 
                 Assert.Equal("Print Preview Control Trial Box", labels("labelProduct"))
                 Assert.Equal("Standard Edition", labels("labelEdition"))
                 Assert.Equal("1.0 ( 1.0.0.0 )", labels("labelVersion"))
-                Assert.Equal("Visual Basic .NET", labels("labelLanguage"))
+                Assert.Equal(Language, labels("labelLanguage"))
                 Assert.Equal("Telsano", labels("labelCompany"))
                 Assert.Equal("Copyright (C) Telsano", labels("labelCopyright"))
             End Using
@@ -351,7 +339,7 @@ Namespace PrintTB.Tests
         <Fact>
         Public Sub ExitClosesTheForm()
             Dim form As FormMain = Open()
-            Ui.Get(Of MenuItem)(form, "menuFileExit").PerformClick()
+            ClickMenu(form, "menuFileExit")
             Assert.True(form.IsDisposed)
         End Sub
 
@@ -386,19 +374,6 @@ Namespace PrintTB.Tests
                 pv.PageCount = 5
                 Click(pv, "Last")
                 Assert.Equal(5, pv.PageNumber)
-            End Using
-        End Sub
-
-        <Fact>
-        Public Sub PaperSizeConvertsToAndFromText()
-            Using form As FormMain = Open()
-                Dim pv As AwPrintPreview = Preview(form)
-                Dim converter As TypeConverter = TypeDescriptor.GetProperties(pv)("PaperSize").Converter
-                Assert.Equal("210, 297", converter.ConvertToString(pv.PaperSize))
-                Dim size As AwPaperSizeF = DirectCast(converter.ConvertFromString("100, 148.5"), AwPaperSizeF)
-                Assert.Equal(100.0F, size.Width)
-                Assert.Equal(148.5F, size.Height)
-                Assert.ThrowsAny(Of Exception)(Function() converter.ConvertFromString("100"))
             End Using
         End Sub
 

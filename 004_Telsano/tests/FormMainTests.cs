@@ -10,7 +10,7 @@ using Xunit;
 
 namespace PrintTB.Tests
 {
-	public class FormMainTests
+	public partial class FormMainTests
 	{
 		private static FormMain Open()
 		{
@@ -23,11 +23,6 @@ namespace PrintTB.Tests
 		private static AwPrintPreview Preview(FormMain form)
 		{
 			return Ui.Get<AwPrintPreview>(form, "awPrintPreview1");
-		}
-
-		private static void Click(AwPrintPreview preview, string button)
-		{
-			Ui.Get<ToolStripButton>(preview, "toolStripButton" + button).PerformClick();
 		}
 
 		/// <summary>Collects the page numbers that the program draws while printing.</summary>
@@ -207,7 +202,7 @@ namespace PrintTB.Tests
 				PictureBox page = Ui.Get<PictureBox>(preview, "picturePage");
 				Assert.Equal(Cursors.Default, page.Cursor);
 
-				Ui.Get<ToolStripMenuItem>(form, "menuToolHandCursor").PerformClick();
+				ClickMenu(form, "menuToolHandCursor");
 				Assert.True(preview.HandCursorEnabled);
 				Cursor open = page.Cursor;
 				Assert.NotEqual(Cursors.Default, open);
@@ -217,10 +212,10 @@ namespace PrintTB.Tests
 				Ui.Call(preview, "picturePage_MouseUp", page, new MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0));
 				Assert.Equal(open, page.Cursor);
 
-				Ui.Get<ToolStripMenuItem>(form, "menuToolDefaultCursor").PerformClick();
+				ClickMenu(form, "menuToolDefaultCursor");
 				Assert.False(preview.HandCursorEnabled);
-				Assert.True(Ui.Get<ToolStripMenuItem>(form, "menuToolDefaultCursor").Checked);
-				Assert.False(Ui.Get<ToolStripMenuItem>(form, "menuToolHandCursor").Checked);
+				Assert.True(MenuChecked(form, "menuToolDefaultCursor"));
+				Assert.False(MenuChecked(form, "menuToolHandCursor"));
 				Assert.Equal(Cursors.Default, page.Cursor);
 			}
 		}
@@ -334,7 +329,7 @@ namespace PrintTB.Tests
 		[Fact]
 		public void PrintToFileWritesTheChosenFile()
 		{
-			string file = Path.Combine(Path.GetTempPath(), "PrintTB_CS2005.prn");
+			string file = Path.Combine(Path.GetTempPath(), typeof(FormMain).Assembly.GetName().Name + ".prn");
 			File.Delete(file);
 			using (FormMain form = Open())
 			{
@@ -368,7 +363,7 @@ namespace PrintTB.Tests
 					icon = Ui.Get<PictureBox>(about, "pictureAppIcon").Image;
 					Ui.Get<Button>(about, "buttonOk").PerformClick();
 				});
-				Ui.Get<ToolStripMenuItem>(form, "menuHelpAbout").PerformClick();
+				ClickMenu(form, "menuHelpAbout");
 
 				Assert.Equal("Print Preview Control Trial Box", labels["labelProduct"]);
 				Assert.Equal("Standard Edition", labels["labelEdition"]);
@@ -385,7 +380,7 @@ namespace PrintTB.Tests
 		public void ExitClosesTheForm()
 		{
 			FormMain form = Open();
-			Ui.Get<ToolStripMenuItem>(form, "menuFileExit").PerformClick();
+			ClickMenu(form, "menuFileExit");
 			Assert.True(form.IsDisposed);
 		}
 
@@ -418,7 +413,6 @@ namespace PrintTB.Tests
 				Assert.Equal(25, Ui.Get<Panel>(preview, "panelBase").Top);
 
 				preview.PageCount = 0;
-				Assert.False(Ui.Get<ToolStrip>(preview, "toolStrip1").Enabled);
 				Assert.False(Ui.Get<PictureBox>(preview, "picturePage").Visible);
 				preview.PageCount = 5;
 				Click(preview, "Last");
