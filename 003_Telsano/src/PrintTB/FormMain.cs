@@ -257,9 +257,9 @@ namespace PrintTB{
 			stFormatLeft.Alignment		= StringAlignment.Near;
 			stFormatCenter.Alignment	= StringAlignment.Center;
 			stFormatRight.Alignment		= StringAlignment.Far;
-			stFormatLeft.FormatFlags	= StringFormatFlags.NoWrap;
-			stFormatCenter.FormatFlags	= StringFormatFlags.NoWrap;
-			stFormatRight.FormatFlags	= StringFormatFlags.NoWrap;
+			stFormatLeft.FormatFlags	= StringFormatFlags.NoClip;
+			stFormatCenter.FormatFlags	= StringFormatFlags.NoClip;
+			stFormatRight.FormatFlags	= StringFormatFlags.NoClip;
 
 			text = e.PageNumber.ToString();
 			e.Graphics.DrawString(text, new Font("Arial", 10),sb1, new RectangleF(20, 275, 170, 10), stFormatCenter);
