@@ -2,7 +2,8 @@
  * Stand-in for the Windows API functions that the programs P/Invoke (user32.dll, gdi32.dll,
  * kernel32.dll, winspool.drv, shell32.dll), for running them under Mono on a machine without
  * Windows. stubs/env builds it into libwin32.so and points the DLL names at it.
- * Device contexts: the screen (96 dpi) and one plain printer device (A4 at 300 dpi).
+ * Device contexts: the screen (96 dpi) and a printer at 300 dpi whose paper size and margins
+ * are those of the default media of the CUPS queue of that name (A4 without margins if none).
  * INI files: real reading and writing. Printers: read from the CUPS queue of that name.
  */
 #include <ctype.h>
@@ -21,7 +22,7 @@
 
 /* ---- device contexts ---- */
 
-typedef struct { int printer; } dc_t;
+typedef struct { int printer; char name[256]; } dc_t;
 static dc_t screen_dc = { 0 };
 
 void *GetDC(void *hwnd) { return &screen_dc; }
@@ -29,9 +30,26 @@ int ReleaseDC(void *hwnd, void *hdc) { return 1; }
 
 void *CreateDC(const char *driver, const char *device, const char *output, void *init)
 {
-	dc_t *dc = malloc(sizeof(dc_t));
+	dc_t *dc = calloc(1, sizeof(dc_t));
 	dc->printer = 1;
+	if (device) strncpy(dc->name, device, sizeof(dc->name) - 1);
 	return dc;
+}
+
+/* The default media of the DC's CUPS printer, in hundredths of a millimetre. */
+static cups_size_t printer_media(dc_t *dc)
+{
+	cups_size_t size = { "", 21000, 29700, 0, 0, 0, 0 };
+	cups_dest_t *dest = cupsGetNamedDest(CUPS_HTTP_DEFAULT, dc->name[0] ? dc->name : NULL, NULL);
+	if (dest) {
+		cups_dinfo_t *info = cupsCopyDestInfo(CUPS_HTTP_DEFAULT, dest);
+		if (info) {
+			cupsGetDestMediaDefault(CUPS_HTTP_DEFAULT, dest, info, 0, &size);
+			cupsFreeDestInfo(info);
+		}
+		cupsFreeDests(1, dest);
+	}
+	return size;
 }
 
 int DeleteDC(void *hdc)
@@ -43,14 +61,16 @@ int DeleteDC(void *hdc)
 int GetDeviceCaps(void *hdc, int index)
 {
 	dc_t *dc = hdc;
+	cups_size_t size;
 	if (dc == NULL || !dc->printer)
 		return (index == LOGPIXELSX || index == LOGPIXELSY) ? 96 : 0;
-	switch (index) {
-	case LOGPIXELSX: case LOGPIXELSY: return 300;
-	case PHYSICALWIDTH: return 2480;    /* 210 mm */
-	case PHYSICALHEIGHT: return 3508;   /* 297 mm */
-	case PHYSICALOFFSETX: return 50;    /* about 4 mm of unprintable margin */
-	case PHYSICALOFFSETY: return 50;
+	if (index == LOGPIXELSX || index == LOGPIXELSY) return 300;
+	size = printer_media(dc);
+	switch (index) {    /* hundredths of a millimetre to dots at 300 dpi */
+	case PHYSICALWIDTH: return size.width * 300 / 2540;
+	case PHYSICALHEIGHT: return size.length * 300 / 2540;
+	case PHYSICALOFFSETX: return size.left * 300 / 2540;
+	case PHYSICALOFFSETY: return size.top * 300 / 2540;
 	}
 	return 0;
 }

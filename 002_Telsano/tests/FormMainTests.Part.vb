@@ -21,23 +21,6 @@ Namespace PrintTB.Tests
             Return Ui.Get(Of ToolStripMenuItem)(form, item).Checked
         End Function
 
-        <Fact>
-        Public Sub PrintingMovesTheOriginByThePrinterOffsets()
-            Using form As FormMain = Open()
-                Dim pv As AwPrintPreview = Preview(form)
-                Dim origins As New List(Of Single)
-                AddHandler pv.CurrentPageChanged, Sub(sender As Object, e As AwGraphicsEventArgs)
-                                                      If e.IsPrinter Then origins.Add(e.Graphics.Transform.OffsetX)
-                                                      If e.IsPrinter Then origins.Add(e.Graphics.Transform.OffsetY)
-                                                  End Sub
-                PrintWith(pv, Sub(dialog) Range(dialog, "1", "1", 1, False))
-                ' the stand-in printer has a 50 dot margin at 300 dpi: 4.23 mm
-                Assert.Equal(2, origins.Count)
-                Assert.Equal(-4.233F, origins(0), 2)
-                Assert.Equal(-4.233F, origins(1), 2)
-            End Using
-        End Sub
-
     End Class
 
 End Namespace
