@@ -1,5 +1,4 @@
 Imports Telsano.PrintPreview
-Imports Xunit
 
 Namespace PrintTB.Tests
 
