@@ -241,6 +241,21 @@ Namespace PrintTB.Tests
                 PrintWith(pv, Sub(dialog) Ui.Get(Of RadioButton)(dialog, "radioCurrentPage").Checked = True)
                 Assert.Equal(New Integer() {2}, pages)
                 Assert.Equal(2, pv.PageNumber)
+
+                ' a page that fails to print is reported to the user
+                Dim printEnded As Boolean = False
+                Dim reported As Boolean = False
+                AddHandler pv.CurrentPageChanged, Sub(sender As Object, e As AwGraphicsEventArgs)
+                                                      If e.IsPrinter Then Throw New InvalidOperationException("out of paper")
+                                                  End Sub
+                Ui.WhenShown(Function(f) Not printEnded AndAlso f.Text = "Confirmation",
+                             Sub(message)
+                                 reported = True
+                                 message.Close()
+                             End Sub)
+                PrintWith(pv, Sub(dialog) Range(dialog, "1", "1", 1, False))
+                printEnded = True
+                Assert.True(reported)
             End Using
         End Sub
 
@@ -288,8 +303,8 @@ Namespace PrintTB.Tests
                                      Ui.Get(Of Button)(dialog, "buttonCancel").PerformClick()
                                  End Sub)
                     Click(pv, "Print")
-                    ' an index past the installed printers selects none
-                    Assert.Equal(-1, chosen)
+                    ' an index past the installed printers selects the default printer
+                    Assert.Equal(0, chosen)
                 End Using
             Finally
                 File.Delete(ini)
@@ -374,6 +389,15 @@ Namespace PrintTB.Tests
                 pv.PageCount = 5
                 Click(pv, "Last")
                 Assert.Equal(5, pv.PageNumber)
+
+                ' pixels convert to inches and millimetres with their fractions
+                For Each type As Type In GetType(AwPrintPreview).Assembly.GetTypes()
+                    If Not type.Name.EndsWith("ConvertScale") Then Continue For
+                    Dim convert As Object = Activator.CreateInstance(type, True)
+                    Dim halfInch As Single = CInt(Ui.Call(convert, "ToPixel", AwScale.Inch, 1.0F)) / 2.0F
+                    Assert.Equal(0.5F, CSng(Ui.Call(convert, "ToInch", AwScale.Pixel, halfInch)))
+                    Assert.Equal(12.7F, CSng(Ui.Call(convert, "ToMillimeter", AwScale.Pixel, halfInch)), 3)
+                Next
             End Using
         End Sub
 

@@ -264,6 +264,21 @@ namespace PrintTB.Tests
 				PrintWith(preview, dialog => Ui.Get<RadioButton>(dialog, "radioCurrentPage").Checked = true);
 				Assert.Equal(new[] { 2 }, pages);
 				Assert.Equal(2, preview.PageNumber);
+
+				// a page that fails to print is reported to the user
+				bool printEnded = false, reported = false;
+				preview.CurrentPageChanged += delegate(object sender, AwGraphicsEventArgs e)
+				{
+					if (e.IsPrinter) throw new InvalidOperationException("out of paper");
+				};
+				Ui.WhenShown(f => !printEnded && f.Text == "Confirmation", message =>
+				{
+					reported = true;
+					message.Close();
+				});
+				PrintWith(preview, dialog => Range(dialog, "1", "1", 1, false));
+				printEnded = true;
+				Assert.True(reported);
 			}
 		}
 
@@ -316,8 +331,8 @@ namespace PrintTB.Tests
 						Ui.Get<Button>(dialog, "buttonCancel").PerformClick();
 					});
 					Click(preview, "Print");
-					// an index past the installed printers selects none
-					Assert.Equal(-1, chosen);
+					// an index past the installed printers selects the default printer
+					Assert.Equal(0, chosen);
 				}
 			}
 			finally
@@ -418,6 +433,16 @@ namespace PrintTB.Tests
 				Click(preview, "Last");
 				Assert.Equal(5, preview.PageNumber);
 				Assert.Equal("5", Ui.Get<Label>(preview, "labelPageCount").Text);
+
+				// pixels convert to inches and millimetres with their fractions
+				foreach (Type type in typeof(AwPrintPreview).Assembly.GetTypes())
+				{
+					if (!type.Name.EndsWith("ConvertScale")) continue;
+					object convert = Activator.CreateInstance(type, true);
+					float halfInch = (int)Ui.Call(convert, "ToPixel", AwScale.Inch, 1f) / 2f;
+					Assert.Equal(0.5f, (float)Ui.Call(convert, "ToInch", AwScale.Pixel, halfInch));
+					Assert.Equal(12.7f, (float)Ui.Call(convert, "ToMillimeter", AwScale.Pixel, halfInch), 3);
+				}
 			}
 		}
 	}

@@ -842,7 +842,10 @@ namespace Start
 			{
 				Process.Start(Application.StartupPath + "\\" + _targetFileName + ".exe");
 			}
-			catch {}
+			catch (Exception ex)
+			{
+				MessageBox.Show(ex.Message, "Confirmation", MessageBoxButtons.OK, MessageBoxIcon.Information);
+			}
 
 			Cursor.Current = Cursors.Default;
 		}
@@ -854,7 +857,10 @@ namespace Start
 			{
 				Process.Start(_pathReadme);
 			}
-			catch {}
+			catch (Exception ex)
+			{
+				MessageBox.Show(ex.Message, "Confirmation", MessageBoxButtons.OK, MessageBoxIcon.Information);
+			}
 
 			Cursor.Current = Cursors.Default;
 		}
@@ -866,7 +872,10 @@ namespace Start
 			{
 				Process.Start(_pathStartGuide);
 			}
-			catch {}
+			catch (Exception ex)
+			{
+				MessageBox.Show(ex.Message, "Confirmation", MessageBoxButtons.OK, MessageBoxIcon.Information);
+			}
 		
 			Cursor.Current = Cursors.Default;
 		}
@@ -878,7 +887,10 @@ namespace Start
 			{
 				Process.Start(_url);
 			}
-			catch {}
+			catch (Exception ex)
+			{
+				MessageBox.Show(ex.Message, "Confirmation", MessageBoxButtons.OK, MessageBoxIcon.Information);
+			}
 
 			Cursor.Current = Cursors.Default;
 		}

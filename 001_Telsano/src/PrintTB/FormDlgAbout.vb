@@ -75,6 +75,7 @@ Public Class FormDlgAbout
     End Structure
 
     Private Declare Function apiSHGetFileInfo Lib "shell32.dll" Alias "SHGetFileInfo" (ByVal pszPath As String, ByVal dwFileAttributes As Integer, ByRef psfi As SHFILEINFO, ByVal cbFileInfo As Integer, ByVal uFlags As Integer) As IntPtr
+    Private Declare Function apiDestroyIcon Lib "user32.dll" Alias "DestroyIcon" (ByVal hIcon As IntPtr) As Boolean
     Private Const MAX_PATH As Integer = 260
     Private Const SHGFI_ICON As Integer = &H100         '/* get icon */
     Private Const SHGFI_LARGEICON As Integer = 0        '/* get large icon */
@@ -96,9 +97,13 @@ Public Class FormDlgAbout
             System.Runtime.InteropServices.Marshal.SizeOf(fi), _
             SHGFI_ICON Or SHGFI_LARGEICON _
         )
-        ' A zero result means the shell call failed and fi holds no icon handle.
+        ' A zero result means the shell call failed and fi holds no icon handle. The handle the
+        ' shell gives is copied into the bitmap and then destroyed.
         If Not hSuccess.Equals(IntPtr.Zero) Then
-            Return Icon.FromHandle(fi.hIcon).ToBitmap
+            Dim appIcon As Icon = Icon.FromHandle(fi.hIcon)
+            getAppIconImage = appIcon.ToBitmap
+            appIcon.Dispose()
+            apiDestroyIcon(fi.hIcon)
         Else
             Return SystemIcons.Application.ToBitmap
         End If

@@ -66,6 +66,7 @@ Public Class FormMain
         Dim f As New FormDlgAbout
         ' Modal, with this form as owner, so it stays above the main window.
         f.ShowDialog(Me)
+        f.Dispose()
     End Sub
 
 
@@ -167,6 +168,14 @@ Public Class FormMain
                 e.Graphics.DrawString(sb, New Font("Arial", 12), brushBlack, New RectangleF(20, 20, 170, 10), sfLeft)
 
         End Select
+
+        brushBlack.Dispose()
+        penBlack01.Dispose()
+        penBlack02.Dispose()
+        penBlack03.Dispose()
+        sfLeft.Dispose()
+        sfCenter.Dispose()
+        sfRight.Dispose()
 
     End Sub
 

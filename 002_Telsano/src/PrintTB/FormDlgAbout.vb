@@ -18,6 +18,10 @@ Namespace PrintTB
                 ByVal uFlags As Integer) As IntPtr
         End Function
 
+        <DllImport("user32.dll", EntryPoint:="DestroyIcon")> _
+        Private Shared Function apiDestroyIcon(ByVal hIcon As IntPtr) As Boolean
+        End Function
+
         ''' <summary>
         ''' Field order and the fixed string lengths must match the native structure, because its
         ''' size is what gets passed as cbFileInfo.
@@ -85,7 +89,11 @@ Namespace PrintTB
             ' return means hIcon was filled.
             hImg = apiSHGetFileInfo(a.Location, 0, assocIcon, Marshal.SizeOf(assocIcon), SHGFI_ICON Or SHGFI_LARGEICON)
             If hImg <> IntPtr.Zero Then
-                img = System.Drawing.Icon.FromHandle(assocIcon.hIcon).ToBitmap()
+                Dim appIcon As Icon = System.Drawing.Icon.FromHandle(assocIcon.hIcon)
+                img = appIcon.ToBitmap()
+                appIcon.Dispose()
+                ' The shell's icon handle is ours to destroy once the bitmap holds a copy.
+                apiDestroyIcon(assocIcon.hIcon)
             Else
                 ' Fallback when the shell gives no icon, so the picture box is never left empty.
                 img = SystemIcons.Application.ToBitmap()

@@ -62,6 +62,7 @@ Public Class FormMain
 
         ' Passing Me makes this form the owner, so the dialog stays modal over it.
         dlg.ShowDialog(Me)
+        dlg.Dispose()
     End Sub
 
     ''' <summary>
@@ -213,6 +214,14 @@ Public Class FormMain
                                       New RectangleF(20, 20, 170, 10), sf)
 
         End Select
+
+        sb.Dispose()
+        thin.Dispose()
+        medium.Dispose()
+        thick.Dispose()
+        sf.Dispose()
+        sfCenter.Dispose()
+        sfRight.Dispose()
 
     End Sub
 

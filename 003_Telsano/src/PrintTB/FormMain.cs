@@ -240,6 +240,7 @@ namespace PrintTB{
 		{
 			FormDlgAbout dlgForm = new	FormDlgAbout();
 			dlgForm.ShowDialog(this);
+			dlgForm.Dispose();
 		}
 		#endregion
 
@@ -334,6 +335,13 @@ namespace PrintTB{
 				break;
 
 			}
+			sb1.Dispose();
+			pen1.Dispose();
+			pen2.Dispose();
+			pen3.Dispose();
+			stFormatLeft.Dispose();
+			stFormatCenter.Dispose();
+			stFormatRight.Dispose();
 		}
 	}
 }

@@ -15,6 +15,9 @@ namespace PrintTB
 		[DllImport("shell32.dll", EntryPoint="SHGetFileInfo")]
 		private static extern IntPtr apiSHGetFileInfo(string pszPath, int dwFileAttributes, ref SHFILEINFO psfi, int cbFileInfo, int uFlags);
 
+		[DllImport("user32.dll", EntryPoint="DestroyIcon")]
+		private static extern bool apiDestroyIcon(IntPtr hIcon);
+
 		[StructLayout(LayoutKind.Sequential)]
 		private struct SHFILEINFO
 		{
@@ -73,7 +76,12 @@ namespace PrintTB
 			IntPtr hImg = apiSHGetFileInfo(a.Location, 0, ref assocIcon, Marshal.SizeOf(assocIcon), SHGFI_ICON | SHGFI_LARGEICON);
 			if (hImg != IntPtr.Zero)
 			{
-				return Icon.FromHandle(assocIcon.hIcon).ToBitmap();
+				// The shell's icon handle is ours to destroy once the bitmap holds a copy.
+				Icon appIcon = Icon.FromHandle(assocIcon.hIcon);
+				Image image = appIcon.ToBitmap();
+				appIcon.Dispose();
+				apiDestroyIcon(assocIcon.hIcon);
+				return image;
 			}
 			return SystemIcons.Application.ToBitmap();
 		}

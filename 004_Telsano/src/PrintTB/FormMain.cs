@@ -83,7 +83,9 @@ namespace PrintTB
 
         private void menuHelpAbout_Click(object sender, EventArgs e)
         {
-            new FormDlgAbout().ShowDialog(this);
+            FormDlgAbout dlg = new FormDlgAbout();
+            dlg.ShowDialog(this);
+            dlg.Dispose();
         }
 
         private void awPrintPreview1_CurrentPageChanged(object sender, AwGraphicsEventArgs e)
@@ -158,6 +160,12 @@ namespace PrintTB
                     e.Graphics.DrawString(s, new Font("Arial", 12f), (System.Drawing.Brush)brush, new RectangleF(20f, 20f, 170f, 10f), stringFormat1);
                     break;
             }
+            brush.Dispose();
+            pen1.Dispose();
+            pen2.Dispose();
+            stringFormat1.Dispose();
+            stringFormat2.Dispose();
+            stringFormat3.Dispose();
         }
 
         protected override void Dispose(bool disposing)

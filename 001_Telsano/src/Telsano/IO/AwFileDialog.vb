@@ -57,6 +57,7 @@ Public Class AwFileDialog
             strFileName = dlgFile.FileName
         End If
 
+        dlgFile.Dispose()
         Return strFileName
 
     End Function
@@ -122,6 +123,7 @@ Public Class AwFileDialog
 
         End Try
 
+        dlgFile.Dispose()
         Return strFileNames
 
     End Function
@@ -178,6 +180,7 @@ Public Class AwFileDialog
             strFileName = dlgFile.FileName
         End If
 
+        dlgFile.Dispose()
         Return strFileName
 
     End Function

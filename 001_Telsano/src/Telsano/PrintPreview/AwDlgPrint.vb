@@ -137,9 +137,8 @@ Public Class AwDlgPrint
 	Private Function getStatusText(ByVal status As Integer) As String
 		Dim ret As String = ""
 
-		' Only a single exact value matches. Combined flags give an empty string, e.g. 129 (1 +
-		' 128).
-		Select Case status
+		' Combined flags are named by their lowest flag, e.g. 129 (1 + 128) shows as paused.
+		Select Case status And -status
 			Case 0 : ret = "Ready"
 			Case 1 : ret = "The printer is paused."
 			Case 2 : ret = "The printer is in an error state."
@@ -212,10 +211,11 @@ Public Class AwDlgPrint
 
 		Try
 			' The saved value is an index into the sorted list, not a name, so it can point
-			' elsewhere if printers change. A bad number or an index out of range is swallowed,
-			' and the stored default falls back to the system default printer's position.
+			' elsewhere if printers change. With no saved value, or a bad number or an index out
+			' of range, the system default printer's position is selected.
 			comboPrinterName.SelectedIndex = Integer.Parse(_ini.GetValue(System.Windows.Forms.Application.ProductName, "PrinterId", initialPos.ToString()))
 		Catch
+			If 0 < prnArray.Count Then comboPrinterName.SelectedIndex = initialPos
 		End Try
 	End Sub
 

@@ -454,11 +454,12 @@ Partial Public Class AwPrintPreview
 			' so the copies are not multiplied a second time.
 			printDocument.PrinterSettings.Copies = 1
 			setPrinterPaperKind()
-			' Any exception from Print is discarded, so the page restore and cursor reset below
-			' still run.
+			' An exception from Print is shown to the user, and the page restore and cursor reset
+			' below still run.
 			Try
 				printDocument.Print()
 			Catch exp As Exception
+				MessageBox.Show(exp.Message, "Confirmation", MessageBoxButtons.OK, MessageBoxIcon.Warning)
 			End Try
 			_currentPageNum = saveCopies
 			PageRefresh()
@@ -647,6 +648,7 @@ Partial Public Class AwPrintPreview
 		picturePage.Visible = False
 		Dim g As Graphics = picturePage.CreateGraphics()
 		g.Clear(picturePage.BackColor)
+		g.Dispose()
 		' Paper millimetres times zoom give the on-screen size; landscape swaps width and height.
 		' Example: A4 at 1.0 on a 96 dpi screen is 210 × 96 / 25.4 ≈ 794 px wide.
 		Dim w As Single = _paperSize.Width * _previewScale
@@ -667,8 +669,9 @@ Partial Public Class AwPrintPreview
 		scrollVertical(CInt((vScrollBar.Maximum - vScrollBar.LargeChange) * _vScrollPos))
 		revisePagePos()
 		picturePage.Refresh()
-		picturePage.Visible = True
+		picturePage.Visible = 0 < _pageCount
 		panelBase.Controls.Remove(label)
+		label.Dispose()
 	End Sub
 
  '	<desc>
@@ -1003,6 +1006,7 @@ Partial Public Class AwPrintPreview
 		Dim m As New Matrix()
 		m.Scale(_previewScale, _previewScale)
 		e.Graphics.MultiplyTransform(m, MatrixOrder.Append)
+		m.Dispose()
 		' Exceptions from preview drawing handlers are discarded so painting goes on.
 		Try
 			RaiseEvent CurrentPageChanged(Me, New AwGraphicsEventArgs(e.Graphics, False, _currentPageNum))
@@ -1020,19 +1024,19 @@ Partial Public Class AwPrintPreview
 		Dim prnData As New PrinterData(printDocument.PrinterSettings.PrinterName)
 		Dim startPage As Integer = 1
 		Dim endPage As Integer = _pageCount
-		' The range is clamped: FromPage below 1 becomes 1, ToPage above PageCount becomes
-		' PageCount, and an end before the start is raised to the start.
+		' The range is clamped: FromPage below 1 becomes 1, an end before the start is raised to
+		' the start, and ToPage above PageCount becomes PageCount.
 		If e.PageSettings.PrinterSettings.PrintRange = PrintRange.SomePages Then
 			startPage = e.PageSettings.PrinterSettings.FromPage
 			endPage = e.PageSettings.PrinterSettings.ToPage
 			If startPage < 1 Then
 				startPage = 1
 			End If
-			If _pageCount < endPage Then
-				endPage = _pageCount
-			End If
 			If endPage < startPage Then
 				endPage = startPage
+			End If
+			If _pageCount < endPage Then
+				endPage = _pageCount
 			End If
 		End If
 		' Print resets the page to 1, so the first PrintPage call lifts it to the start of the
@@ -1053,6 +1057,7 @@ Partial Public Class AwPrintPreview
 		m.Translate(-prnData.OffsetX, -prnData.OffsetY)
 		m.Scale(1.0F, 1.0F)
 		e.Graphics.MultiplyTransform(m, MatrixOrder.Append)
+		m.Dispose()
 		' handleIt is True here and False in the preview, so handlers can tell printing from
 		' screen drawing. Exceptions from handlers are not caught here, unlike in the preview.
 		RaiseEvent CurrentPageChanged(Me, New AwGraphicsEventArgs(e.Graphics, handleIt, _currentPageNum))
@@ -1336,7 +1341,7 @@ Partial Public Class AwPrintPreview
 				Case AwScale.Millimeter
 					Return srcValue
 				Case AwScale.Pixel
-					Return CInt(srcValue / _pixelX * MMINCH)
+					Return srcValue / _pixelX * MMINCH
 				Case Else
 					Return srcValue
 			End Select
@@ -1350,7 +1355,7 @@ Partial Public Class AwPrintPreview
 				Case AwScale.Millimeter
 					Return srcValue / MMINCH
 				Case AwScale.Pixel
-					Return CInt(srcValue / _pixelX)
+					Return srcValue / _pixelX
 				Case Else
 					Return srcValue
 			End Select
@@ -1525,8 +1530,8 @@ Partial Public Class AwPrintPreview
 				' missing second part or a non-number makes the parse or the index throw.
 				Dim data As String() = s.Split(New Char() {","c})
 				Dim paperSize As AwPaperSizeF = New AwPaperSizeF(A4_WIDTH, A4_HEIGHT)
-				paperSize.Width = Single.Parse(data(0).Trim())
-				paperSize.Height = Single.Parse(data(1).Trim())
+				paperSize.Width = Single.Parse(data(0).Trim(), CultureInfo.InvariantCulture)
+				paperSize.Height = Single.Parse(data(1).Trim(), CultureInfo.InvariantCulture)
 				Return paperSize
 			End If
 			Return MyBase.ConvertFrom(context, culture, value)
@@ -1540,7 +1545,7 @@ Partial Public Class AwPrintPreview
 								 ByVal culture As CultureInfo, ByVal value As Object, ByVal destinationType As Type) As Object
 			If destinationType Is GetType(String) Then
 				Dim paperSize As AwPaperSizeF = CType(value, AwPaperSizeF)
-				Return paperSize.Width.ToString() & ", " & paperSize.Height.ToString()
+				Return paperSize.Width.ToString(CultureInfo.InvariantCulture) & ", " & paperSize.Height.ToString(CultureInfo.InvariantCulture)
 			End If
 			Return MyBase.ConvertTo(context, culture, value, destinationType)
 		End Function

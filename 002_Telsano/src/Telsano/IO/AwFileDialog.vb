@@ -49,6 +49,7 @@ Public Class AwFileDialog
             str = openFileDialog1.FileName
         End If
 
+        openFileDialog1.Dispose()
         Return str
     End Function   'GetOpenFileName
 
@@ -102,6 +103,7 @@ Public Class AwFileDialog
                 MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
+        openFileDialog1.Dispose()
         Return _str
     End Function  'GetOpenFileNames
 
@@ -152,6 +154,7 @@ Public Class AwFileDialog
             str = saveFileDialog1.FileName
         End If
 
+        saveFileDialog1.Dispose()
         Return str
     End Function   'GetSaveFileName
     Private Sub New()

@@ -159,7 +159,7 @@ Public Class AwDlgPrint
     Private Function getStatusText(ByVal status As Integer) As String
         'プリンタステータスについて
         Dim statusText As String = ""
-        Select Case status
+        Select Case status And -status
             Case 0
                 statusText = "Ready"
             Case 1
@@ -260,11 +260,12 @@ Public Class AwDlgPrint
         '前回実行時のプリンタインデックスを設定する
         Try
             ' The stored value is an index, not a name, so adding or removing printers can select
-            ' a different printer. A non-numeric or out-of-range value throws and is ignored,
-            ' which leaves nothing selected. Setting SelectedIndex raises SelectedIndexChanged,
-            ' and that handler fills the info labels.
+            ' a different printer. A non-numeric or out-of-range value selects the default
+            ' printer instead. Setting SelectedIndex raises SelectedIndexChanged, and that handler
+            ' fills the info labels.
             comboPrinterName.SelectedIndex = Integer.Parse(_ini.GetValue(Application.ProductName, "PrinterId", idx.ToString))
         Catch
+            If 0 < arrPrinterName.Count Then comboPrinterName.SelectedIndex = idx
         End Try
 
     End Sub

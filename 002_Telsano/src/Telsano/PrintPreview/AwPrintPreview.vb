@@ -305,7 +305,7 @@ Namespace Telsano.PrintPreview
 		''' This method prints displayed page. 
 		''' </summary>
 		''' <remarks>
-		''' Errors raised by the cancel button during printing are ignored.
+		''' An error raised during printing is shown to the user.
 		''' </remarks>
 		Public Sub Print()
 
@@ -344,13 +344,13 @@ Namespace Telsano.PrintPreview
 				printDocument.PrinterSettings.Copies = 1
 				setPrinterPaperKind()
 
-				' Any exception from Print is swallowed, including ones thrown by
-				' CurrentPageChanged handlers during printing. Such an exception ends the job
-				' without a message.
+				' Any exception from Print, including ones thrown by CurrentPageChanged handlers
+				' during printing, ends the job and is shown to the user.
 				Try
 					printDocument.Print()
-				Catch
-					'Ignore error by the cancel by the print management dialog box. 
+				Catch ex As Exception
+					MessageBox.Show(ex.Message, "Confirmation", _
+						MessageBoxButtons.OK, MessageBoxIcon.Warning)
 				End Try
 
 				' The print loop moves _currentPageNum through the range, so the previewed page is
@@ -589,6 +589,7 @@ Namespace Telsano.PrintPreview
 
 			Dim g As Graphics = picturePage.CreateGraphics()
 			g.Clear(picturePage.BackColor)
+			g.Dispose()
 
 			Dim w As Single = _paperSize.Width * _previewScale
 			Dim h As Single = _paperSize.Height * _previewScale
@@ -610,8 +611,9 @@ Namespace Telsano.PrintPreview
 			revisePagePos()
 
 			picturePage.Refresh()
-			picturePage.Visible = True
+			picturePage.Visible = 0 < _pageCount
 			panelBase.Controls.Remove(lb)
+			lb.Dispose()
 		End Sub
 
 
@@ -978,6 +980,7 @@ Namespace Telsano.PrintPreview
 			Dim M As Matrix = New Matrix()
 			M.Scale(_previewScale, _previewScale)
 			e.Graphics.MultiplyTransform(M, MatrixOrder.Append)
+			M.Dispose()
 
 			' A failing handler must not stop the preview from painting, so its exception is
 			' dropped here. PrintPage does not do this.
@@ -1012,13 +1015,13 @@ Namespace Telsano.PrintPreview
 					firstPage = 1
 				End If
 
-				If _pageCount < lastPage Then
-					lastPage = _pageCount
-				End If
-
 				' A From page larger than the To page prints just the From page.
 				If lastPage < firstPage Then
 					lastPage = firstPage
+				End If
+
+				If _pageCount < lastPage Then
+					lastPage = _pageCount
 				End If
 			End If
 
@@ -1043,6 +1046,7 @@ Namespace Telsano.PrintPreview
 			M.Translate(-pd.OffsetX, -pd.OffsetY)
 			M.Scale(1, 1)
 			e.Graphics.MultiplyTransform(M, MatrixOrder.Append)
+			M.Dispose()
 
 			RaiseEvent CurrentPageChanged(Me, New AwGraphicsEventArgs( _
 			 e.Graphics, True, _currentPageNum))
@@ -1297,9 +1301,7 @@ Namespace Telsano.PrintPreview
 					Case AwScale.Millimeter
 						Return srcValue
 					Case AwScale.Pixel
-						' CInt rounds this to whole millimetres, and the Inch case to whole
-						' inches, before returning a Single.
-						Return CInt(srcValue / CSng(_pixelX) * MMINCH)
+						Return srcValue / CSng(_pixelX) * MMINCH
 					Case Else
 						Return srcValue
 				End Select
@@ -1313,7 +1315,7 @@ Namespace Telsano.PrintPreview
 					Case AwScale.Millimeter
 						Return srcValue / MMINCH
 					Case AwScale.Pixel
-						Return CInt(srcValue / CSng(_pixelX))
+						Return srcValue / CSng(_pixelX)
 					Case Else
 						Return srcValue
 				End Select
@@ -1483,8 +1485,8 @@ Namespace Telsano.PrintPreview
 					' than two parts or a part that is not a number throws.
 					strSplit = str.Split(New Char() {","c})
 
-					retInfo.Width = Single.Parse(strSplit(0).Trim())
-					retInfo.Height = Single.Parse(strSplit(1).Trim())
+					retInfo.Width = Single.Parse(strSplit(0).Trim(), System.Globalization.CultureInfo.InvariantCulture)
+					retInfo.Height = Single.Parse(strSplit(1).Trim(), System.Globalization.CultureInfo.InvariantCulture)
 
 					Return retInfo
 				End If
@@ -1498,7 +1500,7 @@ Namespace Telsano.PrintPreview
 			 ByVal destinationType As System.Type) As Object
 				If destinationType Is GetType(String) Then
 					Dim pInfo As AwPaperSizeF = DirectCast(value, AwPaperSizeF)
-					Return pInfo.Width.ToString() & ", " & pInfo.Height.ToString()
+					Return pInfo.Width.ToString(System.Globalization.CultureInfo.InvariantCulture) & ", " & pInfo.Height.ToString(System.Globalization.CultureInfo.InvariantCulture)
 				End If
 				Return MyBase.ConvertTo(context, culture, value, destinationType)
 			End Function

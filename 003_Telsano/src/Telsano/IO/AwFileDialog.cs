@@ -50,6 +50,7 @@ namespace Telsano.IO {
                 retStr = dialog.FileName;
             }
 
+            dialog.Dispose();
             return retStr;
         }
 
@@ -103,6 +104,7 @@ namespace Telsano.IO {
                 MessageBox.Show(str, "Confirmation", MessageBoxButtons.OK, MessageBoxIcon.Information);
             }
 
+            dialog.Dispose();
             return retList;
         }
 
@@ -155,6 +157,7 @@ namespace Telsano.IO {
                 retStr = dialog.FileName;
             }
 
+            dialog.Dispose();
             return retStr;
         }
 

@@ -640,7 +640,7 @@ namespace Telsano.PrintPreview
 		{
 			string statusText = "";
 
-			switch (status)
+			switch (status & -status)
 			{
 				case (int)0:
 					statusText = "Ready";
@@ -806,6 +806,8 @@ namespace Telsano.PrintPreview
 			}
 			catch
 			{
+				if (0 < printerList.Count)
+					this.comboPrinterName.SelectedIndex = selectedIndex;
 			}
 		}
 

@@ -867,8 +867,10 @@ namespace Telsano.PrintPreview
 				{
 					this.printDocument.Print();
 				}
-				catch
-				{}
+				catch(Exception ex)
+				{
+					MessageBox.Show(ex.Message, "Confirmation", MessageBoxButtons.OK, MessageBoxIcon.Warning);
+				}
 
 				this._currentPageNum = displayPageNumber;
 				this.PageRefresh();
@@ -1080,6 +1082,7 @@ namespace Telsano.PrintPreview
 			picturePage.Visible = false;
 			Graphics g = picturePage.CreateGraphics();
 			g.Clear(picturePage.BackColor);
+			g.Dispose();
 
 			// 表示スケールを考慮
 			float width = this._paperSize.Width * this._previewScale;
@@ -1105,8 +1108,9 @@ namespace Telsano.PrintPreview
 			this.revisePagePos();
 
 			picturePage.Refresh();
-			picturePage.Visible = true;
+			picturePage.Visible = 0 < this._pageCount;
 			this.panelBase.Controls.Remove(label);
+			label.Dispose();
 		}
 
 		/// <summary>
@@ -1515,6 +1519,7 @@ namespace Telsano.PrintPreview
 			Matrix transformMatrix = new Matrix();
 			transformMatrix.Scale(_previewScale, _previewScale);
 			e.Graphics.MultiplyTransform(transformMatrix, MatrixOrder.Append);
+			transformMatrix.Dispose();
 
 			// ここで、PagePaintイベントを発生させます。   
 			try
@@ -1551,11 +1556,11 @@ namespace Telsano.PrintPreview
 				if(fromPage < 1)
 					fromPage = 1;
 
-				if(this._pageCount < toPage)
-					toPage = this._pageCount;
-
 				if(toPage < fromPage)
 					toPage = fromPage;
+
+				if(this._pageCount < toPage)
+					toPage = this._pageCount;
 			}
 
 			if(this._currentPageNum < fromPage)
@@ -1572,9 +1577,11 @@ namespace Telsano.PrintPreview
 			transformMatrix.Translate(0 - data.OffsetX, 0 - data.OffsetY);
 			transformMatrix.Scale(1f, 1f);
 			e.Graphics.MultiplyTransform(transformMatrix, MatrixOrder.Append);
+			transformMatrix.Dispose();
 
 			// ここで、PagePaintイベントを発生させます。   
-			this.CurrentPageChanged(this, new AwGraphicsEventArgs(e.Graphics, true, this._currentPageNum));
+			if (this.CurrentPageChanged != null)
+				this.CurrentPageChanged(this, new AwGraphicsEventArgs(e.Graphics, true, this._currentPageNum));
 
 			if (this._collate)
 			{
@@ -1945,7 +1952,7 @@ namespace Telsano.PrintPreview
 					case AwScale.Millimeter:
 						return srcValue;
 					case AwScale.Pixel:
-						return (int)((srcValue / (float)_pixelX) * MMINCH);
+						return (srcValue / (float)_pixelX) * MMINCH;
 					default:
 						return srcValue;
 				}
@@ -1969,7 +1976,7 @@ namespace Telsano.PrintPreview
 					case AwScale.Millimeter:
 						return srcValue / MMINCH;
 					case AwScale.Pixel:
-						return (int)(srcValue / (float)_pixelX);
+						return srcValue / (float)_pixelX;
 					default:
 						return srcValue;
 				}
@@ -2184,8 +2191,8 @@ namespace Telsano.PrintPreview
 
 					AwPaperSizeF value2 = new AwPaperSizeF(Telsano.PrintPreview.AwPrintPreview.A4_WIDTH, Telsano.PrintPreview.AwPrintPreview.A4_HEIGHT);
 
-					value2.Width = float.Parse(s[0].Trim());
-					value2.Height = float.Parse(s[1].Trim());
+					value2.Width = float.Parse(s[0].Trim(), System.Globalization.CultureInfo.InvariantCulture);
+					value2.Height = float.Parse(s[1].Trim(), System.Globalization.CultureInfo.InvariantCulture);
 
 					return value2;
 				}
@@ -2207,7 +2214,7 @@ namespace Telsano.PrintPreview
 				{
 					AwPaperSizeF value2 = (AwPaperSizeF)value;
 					
-					return value2.Width.ToString() + ", " + value2.Height.ToString();
+					return value2.Width.ToString(System.Globalization.CultureInfo.InvariantCulture) + ", " + value2.Height.ToString(System.Globalization.CultureInfo.InvariantCulture);
 				}
 				
 				return base.ConvertTo(context, culture, value, destinationType);

@@ -55,7 +55,7 @@ namespace Telsano.PrintPreview
 				case AwScale.Millimeter:
 					return srcValue;
 				case AwScale.Pixel:
-					return (int)((srcValue / (float)_pixelX) * MMINCH);
+					return (srcValue / (float)_pixelX) * MMINCH;
 				default:
 					return srcValue;
 			}
@@ -79,7 +79,7 @@ namespace Telsano.PrintPreview
 				case AwScale.Millimeter:
 					return srcValue / MMINCH;
 				case AwScale.Pixel:
-					return (int)(srcValue / (float)_pixelX);
+					return srcValue / (float)_pixelX;
 				default:
 					return srcValue;
 			}

@@ -31,6 +31,7 @@ namespace Telsano.IO
             if (dialogResult == DialogResult.OK)
                 str = openFileDialog.FileName;
 
+            openFileDialog.Dispose();
             return str;
         }
 
@@ -68,6 +69,7 @@ namespace Telsano.IO
                 MessageBox.Show(str, "Confirmation", MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
             }
 
+            openFileDialog.Dispose();
             return fileNames;
         }
 
@@ -99,6 +101,7 @@ namespace Telsano.IO
             if (dialogResult == DialogResult.OK)
                 str = saveFileDialog.FileName;
 
+            saveFileDialog.Dispose();
             return str;
         }
 

@@ -109,7 +109,7 @@ namespace Telsano.PrintPreview
 		{
 			string ret = "";
 
-			switch(status)
+			switch(status & -status)
 			{
 				case 0:
 					ret = "Ready";			//準備完了
@@ -238,7 +238,9 @@ namespace Telsano.PrintPreview
 					= int.Parse(this._ini.GetValue(Application.ProductName, "PrinterId", selectedIndex.ToString()));
 			}
 			catch
-			{			
+			{
+				if(sl.Count > 0)
+					this.comboPrinterName.SelectedIndex = selectedIndex;
 			}
 		}
 

@@ -801,8 +801,9 @@ namespace Telsano.PrintPreview
 				{
 					this.printDocument.Print();
 				}
-				catch
+				catch (Exception ex)
 				{
+					MessageBox.Show(ex.Message, "Confirmation", MessageBoxButtons.OK, MessageBoxIcon.Warning);
 				}
 				this._currentPageNum = curNum;
 				this.PageRefresh();
@@ -1029,6 +1030,7 @@ namespace Telsano.PrintPreview
 			//Clear the screen.
 			Graphics g = picturePage.CreateGraphics();
 			g.Clear(picturePage.BackColor);
+			g.Dispose();
 
 			//Set the size of the document page from the paper size selected with pull down menu or dialog box.
 			float pw, ph;
@@ -1052,8 +1054,9 @@ namespace Telsano.PrintPreview
 			this.picturePage.Refresh();
 
 			//Return the document page.
-			picturePage.Visible = true;
+			picturePage.Visible = 0 < this._pageCount;
 			panelBase.Controls.Remove(label1);
+			label1.Dispose();
 		}
 
 		/// <summary>
@@ -1503,6 +1506,7 @@ namespace Telsano.PrintPreview
 			Matrix m = new Matrix();
 			m.Scale(this._previewScale, this._previewScale);
 			e.Graphics.MultiplyTransform(m, MatrixOrder.Append);
+			m.Dispose();
 
 			// Executes the contents of the event handler.
 			try
@@ -1538,13 +1542,13 @@ namespace Telsano.PrintPreview
 				{
 					fromPage = 1;
 				}
-				if (this._pageCount < toPage)
-				{
-					toPage = this._pageCount;
-				}
 				if (toPage < fromPage)
 				{
 					toPage = fromPage;
+				}
+				if (this._pageCount < toPage)
+				{
+					toPage = this._pageCount;
 				}
 			}
 			if (this._currentPageNum < fromPage)
@@ -1563,9 +1567,11 @@ namespace Telsano.PrintPreview
 			mt.Translate(0 - pd.OffsetX, 0 - pd.OffsetY);
 			mt.Scale(1, 1);
 			e.Graphics.MultiplyTransform(mt, MatrixOrder.Append);
+			mt.Dispose();
 
 			//Execute the contents of the event handler.
-			this.CurrentPageChanged(this, new AwGraphicsEventArgs(e.Graphics, true, this._currentPageNum));
+			if (this.CurrentPageChanged != null)
+				this.CurrentPageChanged(this, new AwGraphicsEventArgs(e.Graphics, true, this._currentPageNum));
 			if (this._collate)
 			{
 				if (this._currentPageNum < toPage)
@@ -1949,7 +1955,7 @@ namespace Telsano.PrintPreview
 					case AwScale.Millimeter:
 						return srcValue;
 					case AwScale.Pixel:
-						return (int)(srcValue / this._pixelX * MMINCH);
+						return (srcValue / this._pixelX * MMINCH);
 					default:
 						return srcValue;
 				}
@@ -1970,7 +1976,7 @@ namespace Telsano.PrintPreview
 					case AwScale.Millimeter:
 						return (srcValue / MMINCH);
 					case AwScale.Pixel:
-						return (int)(srcValue / this._pixelX);
+						return (srcValue / this._pixelX);
 					default:
 						return srcValue;
 				}
@@ -2222,8 +2228,8 @@ namespace Telsano.PrintPreview
 				{
 					string[] values = ((string)value).Split(new char[]{','});
 					AwPaperSizeF result = new AwPaperSizeF(A4_WIDTH, A4_HEIGHT);
-					result.Width = float.Parse(values[0].Trim());
-					result.Height = float.Parse(values[1].Trim());
+					result.Width = float.Parse(values[0].Trim(), System.Globalization.CultureInfo.InvariantCulture);
+					result.Height = float.Parse(values[1].Trim(), System.Globalization.CultureInfo.InvariantCulture);
 					return result;
 				}
 				return base.ConvertFrom(context, culture, value);
@@ -2243,7 +2249,7 @@ namespace Telsano.PrintPreview
 				if (destinationType == typeof(string))
 				{
                     AwPaperSizeF val = (AwPaperSizeF)value;
-                    return (val.Width.ToString() + ", " + val.Height.ToString());
+                    return (val.Width.ToString(System.Globalization.CultureInfo.InvariantCulture) + ", " + val.Height.ToString(System.Globalization.CultureInfo.InvariantCulture));
 				}
 				return base.ConvertTo(context, culture, value, destinationType);
 			}
