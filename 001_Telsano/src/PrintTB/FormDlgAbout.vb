@@ -100,10 +100,9 @@ Public Class FormDlgAbout
         ' A zero result means the shell call failed and fi holds no icon handle. The handle the
         ' shell gives is copied into the bitmap and then destroyed.
         If Not hSuccess.Equals(IntPtr.Zero) Then
-            Dim appIcon As Icon = Icon.FromHandle(fi.hIcon)
-            getAppIconImage = appIcon.ToBitmap
-            appIcon.Dispose()
+            Dim iconImage As Image = Icon.FromHandle(fi.hIcon).ToBitmap
             apiDestroyIcon(fi.hIcon)
+            Return iconImage
         Else
             Return SystemIcons.Application.ToBitmap
         End If

@@ -89,9 +89,7 @@ Namespace PrintTB
             ' return means hIcon was filled.
             hImg = apiSHGetFileInfo(a.Location, 0, assocIcon, Marshal.SizeOf(assocIcon), SHGFI_ICON Or SHGFI_LARGEICON)
             If hImg <> IntPtr.Zero Then
-                Dim appIcon As Icon = System.Drawing.Icon.FromHandle(assocIcon.hIcon)
-                img = appIcon.ToBitmap()
-                appIcon.Dispose()
+                img = System.Drawing.Icon.FromHandle(assocIcon.hIcon).ToBitmap()
                 ' The shell's icon handle is ours to destroy once the bitmap holds a copy.
                 apiDestroyIcon(assocIcon.hIcon)
             Else

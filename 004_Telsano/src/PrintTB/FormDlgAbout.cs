@@ -77,9 +77,7 @@ namespace PrintTB
 			if (hImg != IntPtr.Zero)
 			{
 				// The shell's icon handle is ours to destroy once the bitmap holds a copy.
-				Icon appIcon = Icon.FromHandle(assocIcon.hIcon);
-				Image image = appIcon.ToBitmap();
-				appIcon.Dispose();
+				Image image = Icon.FromHandle(assocIcon.hIcon).ToBitmap();
 				apiDestroyIcon(assocIcon.hIcon);
 				return image;
 			}
