@@ -1,3 +1,4 @@
+Imports System.Diagnostics
 Imports System.IO
 Imports System.Reflection
 Imports System.Text.RegularExpressions
@@ -69,21 +70,32 @@ Namespace PrintTB.Tests
         End Function
 
         ''' <summary>
-        ''' Waits for the PDF file that the PDF printer writes for a job sent after since, and counts
-        ''' its pages. Mono sends every job untitled, so the job is known by its time.
+        ''' Waits until the PDF printer has written every job sent so far, and counts the pages of the
+        ''' PDF file written after since. Mono sends every job untitled, so each job overwrites the same
+        ''' file, and the last job is the one still there once the queue is empty.
         ''' </summary>
         Public Function PdfPages(ByVal since As DateTime) As Integer
             For i As Integer = 1 To 300
-                For Each file As String In Directory.GetFiles(PdfFolder, "*.pdf")
-                    If System.IO.File.GetLastWriteTime(file) < since Then Continue For
-                    Dim text As String = System.IO.File.ReadAllText(file)
-                    If text.TrimEnd().EndsWith("%%EOF") Then
-                        Return Regex.Matches(text, "/Type\s*/Page\b(?!s)").Count
-                    End If
-                Next
+                If QueuedJobs() = "" Then Exit For
                 Thread.Sleep(100)
             Next
+            For Each file As String In Directory.GetFiles(PdfFolder, "*.pdf")
+                If System.IO.File.GetLastWriteTime(file) < since Then Continue For
+                Return Regex.Matches(System.IO.File.ReadAllText(file), "/Type\s*/Page\b(?!s)").Count
+            Next
             Return 0
+        End Function
+
+        ''' <summary>The jobs that the printers still hold, as lpstat lists them.</summary>
+        Private Function QueuedJobs() As String
+            Dim info As New ProcessStartInfo("lpstat", "-o")
+            info.UseShellExecute = False
+            info.RedirectStandardOutput = True
+            Using command As Process = Process.Start(info)
+                Dim output As String = command.StandardOutput.ReadToEnd().Trim()
+                command.WaitForExit()
+                Return output
+            End Using
         End Function
     End Module
 

@@ -1,4 +1,5 @@
 using System;
+using System.Diagnostics;
 using System.IO;
 using System.Reflection;
 using System.Text.RegularExpressions;
@@ -78,25 +79,36 @@ namespace PrintTB.Tests
 		}
 
 		/// <summary>
-		/// Waits for the PDF file that the PDF printer writes for a job sent after since, and counts
-		/// its pages. Mono sends every job untitled, so the job is known by its time.
+		/// Waits until the PDF printer has written every job sent so far, and counts the pages of the
+		/// PDF file written after since. Mono sends every job untitled, so each job overwrites the same
+		/// file, and the last job is the one still there once the queue is empty.
 		/// </summary>
 		public static int PdfPages(DateTime since)
 		{
-			for (int i = 0; i < 300; i++)
+			for (int i = 0; i < 300 && QueuedJobs() != ""; i++)
 			{
-				foreach (string file in Directory.GetFiles(PdfFolder, "*.pdf"))
-				{
-					if (File.GetLastWriteTime(file) < since) continue;
-					string text = File.ReadAllText(file);
-					if (text.TrimEnd().EndsWith("%%EOF"))
-					{
-						return Regex.Matches(text, @"/Type\s*/Page\b(?!s)").Count;
-					}
-				}
 				Thread.Sleep(100);
 			}
+			foreach (string file in Directory.GetFiles(PdfFolder, "*.pdf"))
+			{
+				if (File.GetLastWriteTime(file) < since) continue;
+				return Regex.Matches(File.ReadAllText(file), @"/Type\s*/Page\b(?!s)").Count;
+			}
 			return 0;
+		}
+
+		/// <summary>The jobs that the printers still hold, as lpstat lists them.</summary>
+		private static string QueuedJobs()
+		{
+			ProcessStartInfo info = new ProcessStartInfo("lpstat", "-o");
+			info.UseShellExecute = false;
+			info.RedirectStandardOutput = true;
+			using (Process command = Process.Start(info))
+			{
+				string output = command.StandardOutput.ReadToEnd().Trim();
+				command.WaitForExit();
+				return output;
+			}
 		}
 	}
 }
