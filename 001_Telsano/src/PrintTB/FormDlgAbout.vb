@@ -43,7 +43,7 @@ Public Class FormDlgAbout
 #End Region
 
 
-#Region " "
+#Region " Website "
 
     '
     '   LinkLabel : Website

@@ -72,7 +72,7 @@ Public Class FormMain
 
     Private Sub awPrintPreview1_CurrentPageChanged(ByVal sender As Object, ByVal e As Telsano.PrintPreview.AwGraphicsEventArgs) Handles awPrintPreview1.CurrentPageChanged
         Dim brushBlack As SolidBrush = New SolidBrush(Color.Black)
-        Dim sb As String
+        Dim message As String
         Dim penBlack01 As Pen = New Pen(Color.Black, (0.1))
         Dim penBlack02 As Pen = New Pen(Color.Black, (0.2))
         Dim penBlack03 As Pen = New Pen(Color.Black, (0.3))
@@ -91,20 +91,20 @@ Public Class FormMain
         sfRight.FormatFlags = StringFormatFlags.NoClip
         'end define formats of string ------------
 
-        sb = e.PageNumber.ToString
+        message = e.PageNumber.ToString
         ' Drawn before the Select Case, so every page gets its number at the foot, including any
         ' page outside 1 to 3.
-        e.Graphics.DrawString(sb, New Font("Arial", 10), brushBlack, New RectangleF(20, 275, 170, 10), sfCenter)
+        e.Graphics.DrawString(message, New Font("Arial", 10), brushBlack, New RectangleF(20, 275, 170, 10), sfCenter)
 
         ' Content is chosen by page number. The designer sets PageCount to 3, so a new page needs
         ' both a new Case and a higher count.
         Select Case e.PageNumber
             Case 1
-                sb = "Print Preview Control Trial Box"
-                e.Graphics.DrawString(sb, New Font("Arial Black", 18), brushBlack, New RectangleF(20, 20, 170, 15), sfCenter)
+                message = "Print Preview Control Trial Box"
+                e.Graphics.DrawString(message, New Font("Arial Black", 18), brushBlack, New RectangleF(20, 20, 170, 15), sfCenter)
 
-                sb = "This is the sample software that used the Print Preview Control that was developed by Telsano. You can buy source codes ( C#2005, VB2005, C#.NET, VB.NET ) of this software."
-                e.Graphics.DrawString(sb, New Font("Arial", 12), brushBlack, New RectangleF(20, 40, 170, 15), sfLeft)
+                message = "This is the sample software that used the Print Preview Control that was developed by Telsano. You can buy source codes ( C#2005, VB2005, C#.NET, VB.NET ) of this software."
+                e.Graphics.DrawString(message, New Font("Arial", 12), brushBlack, New RectangleF(20, 40, 170, 15), sfLeft)
                 ' The table is 170 by 120 from (20,60). Rows split at 90, 120 and 150, each 30
                 ' high, and the line at x=60 divides the label and description columns.
                 e.Graphics.DrawRectangle(penBlack03, 20, 60, 170, 120)
@@ -113,59 +113,59 @@ Public Class FormMain
                 e.Graphics.DrawLine(penBlack01, 20, 150, 190, 150)
                 e.Graphics.DrawLine(penBlack01, 60, 60, 60, 180)
 
-                sb = "Page Change"
+                message = "Page Change"
                 ' Cell text is inset 4 units from the left and 5 from the row top. Descriptions
                 ' run from 64 to 186, inside the right border at 190.
-                e.Graphics.DrawString(sb, New Font("Arial", 12), brushBlack, New RectangleF(24, 65, 40, 10), sfLeft)
-                sb = "Can display any page by clicking a page move button or by entering a page number."
-                e.Graphics.DrawString(sb, New Font("Arial", 12), brushBlack, New RectangleF(64, 65, 122, 30), sfLeft)
+                e.Graphics.DrawString(message, New Font("Arial", 12), brushBlack, New RectangleF(24, 65, 40, 10), sfLeft)
+                message = "Can display any page by clicking a page move button or by entering a page number."
+                e.Graphics.DrawString(message, New Font("Arial", 12), brushBlack, New RectangleF(64, 65, 122, 30), sfLeft)
 
-                sb = "Scroll"
-                e.Graphics.DrawString(sb, New Font("Arial", 12), brushBlack, New RectangleF(24, 95, 40, 10), sfLeft)
-                sb = "Can scroll the position of page that is displayed in the preview screen."
-                e.Graphics.DrawString(sb, New Font("Arial", 12), brushBlack, New RectangleF(64, 95, 122, 30), sfLeft)
+                message = "Scroll"
+                e.Graphics.DrawString(message, New Font("Arial", 12), brushBlack, New RectangleF(24, 95, 40, 10), sfLeft)
+                message = "Can scroll the position of page that is displayed in the preview screen."
+                e.Graphics.DrawString(message, New Font("Arial", 12), brushBlack, New RectangleF(64, 95, 122, 30), sfLeft)
 
-                sb = "Zoom"
-                e.Graphics.DrawString(sb, New Font("Arial", 12), brushBlack, New RectangleF(24, 125, 40, 10), sfLeft)
-                sb = "Can adjust the scale of page that is displayed in the preview screen by clicking a scale change button or by entering a scale value."
-                e.Graphics.DrawString(sb, New Font("Arial", 12), brushBlack, New RectangleF(64, 125, 122, 30), sfLeft)
+                message = "Zoom"
+                e.Graphics.DrawString(message, New Font("Arial", 12), brushBlack, New RectangleF(24, 125, 40, 10), sfLeft)
+                message = "Can adjust the scale of page that is displayed in the preview screen by clicking a scale change button or by entering a scale value."
+                e.Graphics.DrawString(message, New Font("Arial", 12), brushBlack, New RectangleF(64, 125, 122, 30), sfLeft)
 
-                sb = "Print"
-                e.Graphics.DrawString(sb, New Font("Arial", 12), brushBlack, New RectangleF(24, 155, 40, 10), sfLeft)
-                sb = "Can output it to a printer. Can set up printer by the print dialog box. Can support printing of plural copies without depending on the function of a printer driver."
-                e.Graphics.DrawString(sb, New Font("Arial", 12), brushBlack, New RectangleF(64, 155, 122, 30), sfLeft)
+                message = "Print"
+                e.Graphics.DrawString(message, New Font("Arial", 12), brushBlack, New RectangleF(24, 155, 40, 10), sfLeft)
+                message = "Can output it to a printer. Can set up printer by the print dialog box. Can support printing of plural copies without depending on the function of a printer driver."
+                e.Graphics.DrawString(message, New Font("Arial", 12), brushBlack, New RectangleF(64, 155, 122, 30), sfLeft)
 
             Case 2
-                sb = "How to draw"
-                e.Graphics.DrawString(sb, New Font("Arial Black", 18), brushBlack, New RectangleF(20, 20, 170, 15), sfCenter)
+                message = "How to draw"
+                e.Graphics.DrawString(message, New Font("Arial Black", 18), brushBlack, New RectangleF(20, 20, 170, 15), sfCenter)
 
-                sb = "Event data of ChangeCurrentPage has the Graphics as drawing surface of a page. Can execute drawing to this drawing surface by using a method of the Graphics class of the .NETFramework."
-                e.Graphics.DrawString(sb, New Font("Arial", 12), brushBlack, New RectangleF(20, 40, 170, 20), sfLeft)
+                message = "Event data of ChangeCurrentPage has the Graphics as drawing surface of a page. Can execute drawing to this drawing surface by using a method of the Graphics class of the .NETFramework."
+                e.Graphics.DrawString(message, New Font("Arial", 12), brushBlack, New RectangleF(20, 40, 170, 20), sfLeft)
 
-                sb = "* Uses the DrawString method for drawing of strings."
-                e.Graphics.DrawString(sb, New Font("Arial", 12), brushBlack, New RectangleF(20, 70, 170, 10), sfLeft)
+                message = "* Uses the DrawString method for drawing of strings."
+                e.Graphics.DrawString(message, New Font("Arial", 12), brushBlack, New RectangleF(20, 70, 170, 10), sfLeft)
 
-                sb = "String"
-                e.Graphics.DrawString(sb, New Font("Arial Black", 12), brushBlack, New RectangleF(30, 80, 100, 10), sfLeft)
+                message = "String"
+                e.Graphics.DrawString(message, New Font("Arial Black", 12), brushBlack, New RectangleF(30, 80, 100, 10), sfLeft)
 
-                sb = "* Uses the DrawLine method for drawing of lines."
-                e.Graphics.DrawString(sb, New Font("Arial", 12), brushBlack, New RectangleF(20, 100, 170, 10), sfLeft)
+                message = "* Uses the DrawLine method for drawing of lines."
+                e.Graphics.DrawString(message, New Font("Arial", 12), brushBlack, New RectangleF(20, 100, 170, 10), sfLeft)
                 e.Graphics.DrawLine(penBlack01, 30, 110, 130, 110)
 
-                sb = "* Uses the DrawRectangle method for drawing of rectangles."
-                e.Graphics.DrawString(sb, New Font("Arial", 12), brushBlack, New RectangleF(20, 130, 170, 10), sfLeft)
+                message = "* Uses the DrawRectangle method for drawing of rectangles."
+                e.Graphics.DrawString(message, New Font("Arial", 12), brushBlack, New RectangleF(20, 130, 170, 10), sfLeft)
                 e.Graphics.DrawRectangle(penBlack01, 30, 140, 100, 30)
 
-                sb = "* Uses the DrawEllipse method for drawing of ellipse."
-                e.Graphics.DrawString(sb, New Font("Arial", 12), brushBlack, New RectangleF(20, 190, 170, 10), sfLeft)
+                message = "* Uses the DrawEllipse method for drawing of ellipse."
+                e.Graphics.DrawString(message, New Font("Arial", 12), brushBlack, New RectangleF(20, 190, 170, 10), sfLeft)
                 e.Graphics.DrawEllipse(penBlack01, 30, 200, 100, 30)
 
-                sb = "In addition, can use methods that are implemented in the Graphics class of the .NET Framework."
-                e.Graphics.DrawString(sb, New Font("Arial", 12), brushBlack, New RectangleF(20, 250, 170, 20), sfLeft)
+                message = "In addition, can use methods that are implemented in the Graphics class of the .NET Framework."
+                e.Graphics.DrawString(message, New Font("Arial", 12), brushBlack, New RectangleF(20, 250, 170, 20), sfLeft)
 
             Case 3
-                sb = "Please see the Readme and web site for further details of this control."
-                e.Graphics.DrawString(sb, New Font("Arial", 12), brushBlack, New RectangleF(20, 20, 170, 10), sfLeft)
+                message = "Please see the Readme and web site for further details of this control."
+                e.Graphics.DrawString(message, New Font("Arial", 12), brushBlack, New RectangleF(20, 20, 170, 10), sfLeft)
 
         End Select
 

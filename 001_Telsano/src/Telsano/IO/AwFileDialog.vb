@@ -24,7 +24,7 @@ Public Class AwFileDialog
         ByVal filter As String _
         ) As String
 
-        Dim oBuscar As System.Windows.Forms.DialogResult
+        Dim result As System.Windows.Forms.DialogResult
         Dim dlgFile As New System.Windows.Forms.OpenFileDialog()
         Dim strFileName As String = ""
 
@@ -47,13 +47,13 @@ Public Class AwFileDialog
 
         ' Without an owner, ShowDialog uses the currently active window as owner.
         If Not owner Is Nothing Then
-            oBuscar = dlgFile.ShowDialog(owner)
+            result = dlgFile.ShowDialog(owner)
         Else
-            oBuscar = dlgFile.ShowDialog()
+            result = dlgFile.ShowDialog()
         End If
 
         ' Any result but OK leaves the empty string, which means no file was chosen.
-        If oBuscar = DialogResult.OK Then
+        If result = DialogResult.OK Then
             strFileName = dlgFile.FileName
         End If
 
@@ -79,7 +79,7 @@ Public Class AwFileDialog
         ByVal filter As String _
         ) As String()
 
-        Dim oBuscar As System.Windows.Forms.DialogResult
+        Dim result As System.Windows.Forms.DialogResult
         Dim dlgFile As New System.Windows.Forms.OpenFileDialog()
         ' Stays Nothing, not an empty array, when the user cancels or the dialog fails.
         Dim strFileNames As String() = Nothing
@@ -103,12 +103,12 @@ Public Class AwFileDialog
 
         Try
             If Not owner Is Nothing Then
-                oBuscar = dlgFile.ShowDialog(owner)
+                result = dlgFile.ShowDialog(owner)
             Else
-                oBuscar = dlgFile.ShowDialog()
+                result = dlgFile.ShowDialog()
             End If
 
-            If oBuscar = DialogResult.OK Then
+            If result = DialogResult.OK Then
                 strFileNames = dlgFile.FileNames
             End If
 
@@ -147,7 +147,7 @@ Public Class AwFileDialog
         ByVal filter As String _
         ) As String
 
-        Dim oBuscar As System.Windows.Forms.DialogResult
+        Dim result As System.Windows.Forms.DialogResult
         Dim dlgFile As New System.Windows.Forms.SaveFileDialog()
         Dim strFileName As String = ""
 
@@ -171,12 +171,12 @@ Public Class AwFileDialog
         End If
 
         If Not owner Is Nothing Then
-            oBuscar = dlgFile.ShowDialog(owner)
+            result = dlgFile.ShowDialog(owner)
         Else
-            oBuscar = dlgFile.ShowDialog()
+            result = dlgFile.ShowDialog()
         End If
 
-        If oBuscar = DialogResult.OK Then
+        If result = DialogResult.OK Then
             strFileName = dlgFile.FileName
         End If
 

@@ -14,7 +14,7 @@ Namespace Telsano.PrintPreview
 ''' </summary>
 Public Class AwDlgPrint
 
-#Region "Ini.API"
+#Region " Win API "
 	'プリンタオープン
 	Private Declare Function apiOpenPrinter Lib "winspool.drv" _
 		Alias "OpenPrinter" _
@@ -172,7 +172,6 @@ Public Class AwDlgPrint
 	End Function
 
 	Private Sub AwDlgPrint_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-		Dim ps As New System.Drawing.Printing.PrinterSettings
 		Dim pdoc As PrintDocument
 		Dim defaultPrinterName As String
 		Dim i As Integer
@@ -182,7 +181,7 @@ Public Class AwDlgPrint
 
         pdoc = New PrintDocument()
         defaultPrinterName = pdoc.PrinterSettings.PrinterName
-        Dim prname As [String]
+        Dim prname As String
 
         For Each printerName As String _
             In System.Drawing.Printing.PrinterSettings.InstalledPrinters
@@ -220,18 +219,15 @@ Public Class AwDlgPrint
 	End Sub
 
 	Private Sub AwDlgPrint_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
-		Dim errFlag As Boolean
-
 		Dim fromPage As Integer
 		Dim toPage As Integer
 		Dim numCopies As Int16
 
-		Dim innerErrorCheck As Boolean
-		errFlag = True
+		Dim isError As Boolean
 		fromPage = 1
 		toPage = _pageCount
 		numCopies = 1
-		innerErrorCheck = False
+		isError = False
 
 		' A cancel skips validation and leaves _ps untouched.
 		If Me.DialogResult = System.Windows.Forms.DialogResult.Cancel Then Return
@@ -242,18 +238,18 @@ Public Class AwDlgPrint
 			' The copies box allows at most 1000, which fits in Int16.
 			numCopies = Convert.ToInt16(numericCopies.Value)
 
-			If fromPage < 1 Then innerErrorCheck = True
-			If toPage < 1 Then innerErrorCheck = True
-			If toPage < fromPage Then innerErrorCheck = True
-			If numCopies < 1 Then innerErrorCheck = True
+			If fromPage < 1 Then isError = True
+			If toPage < 1 Then isError = True
+			If toPage < fromPage Then isError = True
+			If numCopies < 1 Then isError = True
 
 		Catch ex As Exception
-			innerErrorCheck = True
+			isError = True
 		End Try
 
 		' A failed parse counts as an input error, as do a start or end below 1, an end before the
 		' start, or fewer than one copy. Closing is cancelled so the user can correct the values.
-		If innerErrorCheck = errFlag Then
+		If isError Then
 			Dim mes As String
 			mes = "Inputted value is not right.    "
 			MessageBox.Show(mes, "Confirmation", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -268,7 +264,7 @@ Public Class AwDlgPrint
 		_ps.PrinterName = comboPrinterName.Text
 		_ps.PrintToFile = checkPrintToFile.Checked
         ' Current page also ends up as SomePages, with both ends set to the current page.
-        If radioAllPages.Checked = errFlag Then
+        If radioAllPages.Checked Then
             _ps.PrintRange = PrintRange.AllPages
         Else
             _ps.PrintRange = PrintRange.SomePages
@@ -315,41 +311,29 @@ Public Class AwDlgPrint
 	End Sub
 
 	Private Sub radioAllPages_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles radioAllPages.CheckedChanged
-		Dim doneFlag As Boolean
-		doneFlag = True
-
-		If radioAllPages.Checked = doneFlag Then
+		If radioAllPages.Checked Then
 			textFromPage.Text = "1"
 			textToPage.Text = _pageCount.ToString()
 		End If
 	End Sub
 
 	Private Sub radioCurrentPage_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles radioCurrentPage.CheckedChanged
-		Dim doneFlag As Boolean
-		doneFlag = True
-
-		If radioCurrentPage.Checked = doneFlag Then
+		If radioCurrentPage.Checked Then
 			textFromPage.Text = _currentPageNum.ToString()
 			textToPage.Text = _currentPageNum.ToString()
 		End If
 	End Sub
 
 	Private Sub textFromPage_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles textFromPage.TextChanged
-		Dim doneFlag As Boolean
-		doneFlag = True
-
 		' Only typing by the user switches to Pages. The radio handlers set these boxes while they
 		' are unfocused.
-		If textFromPage.Focused = doneFlag Then
+		If textFromPage.Focused Then
 			radioSomePages.Checked = True
 		End If
 	End Sub
 
 	Private Sub textToPage_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles textToPage.TextChanged
-		Dim doneFlag As Boolean
-		doneFlag = True
-
-		If textToPage.Focused = doneFlag Then
+		If textToPage.Focused Then
 			radioSomePages.Checked = True
 		End If
 	End Sub
@@ -371,10 +355,7 @@ Public Class AwDlgPrint
 	End Sub
 
 	Private Sub checkCollate_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles checkCollate.CheckedChanged
-		Dim doneFlag As Boolean
-		doneFlag = True
-
-		If checkCollate.Checked = doneFlag Then
+		If checkCollate.Checked Then
 			pictureCollateTrue.Visible = True
 			pictureCollateFalse.Visible = False
 		Else

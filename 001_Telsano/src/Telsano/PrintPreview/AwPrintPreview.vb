@@ -256,8 +256,8 @@ Partial Public Class AwPrintPreview
 		Get
 			Return _paperKind
 		End Get
-		Set(ByVal s As AwPaperKind)
-			_paperKind = s
+		Set(ByVal value As AwPaperKind)
+			_paperKind = value
 			setPreviewPage()
 		End Set
 	End Property
@@ -271,8 +271,8 @@ Partial Public Class AwPrintPreview
 		Get
 			Return _orientation
 		End Get
-		Set(ByVal s As System.Windows.Forms.Orientation)
-			_orientation = s
+		Set(ByVal value As System.Windows.Forms.Orientation)
+			_orientation = value
 			setPreviewPage()
 		End Set
 	End Property
@@ -287,8 +287,8 @@ Partial Public Class AwPrintPreview
 		Get
 			Return _pageCount
 		End Get
-		Set(ByVal s As Integer)
-			_pageCount = s
+		Set(ByVal value As Integer)
+			_pageCount = value
 			Dim visible As Boolean
 			' Zero or fewer pages hides the page and disables navigation. The current page number
 			' is not clamped here; the paint handler clamps it.
@@ -324,8 +324,8 @@ Partial Public Class AwPrintPreview
 		Get
 			Return _paperSize
 		End Get
-		Set(ByVal s As AwPaperSizeF)
-			_paperSize = s
+		Set(ByVal value As AwPaperSizeF)
+			_paperSize = value
 			setPreviewPage()
 		End Set
 	End Property
@@ -340,10 +340,9 @@ Partial Public Class AwPrintPreview
 		Get
 			Return panelToolbar.Visible
 		End Get
-		Set(ByVal s As Boolean)
-			Dim visible As Boolean = True
-			panelToolbar.Visible = s
-			If s = visible Then
+		Set(ByVal value As Boolean)
+			panelToolbar.Visible = value
+			If value Then
 				panelBase.Top = 25
 				panelBase.Height = Me.Height - 25
 			Else
@@ -363,8 +362,8 @@ Partial Public Class AwPrintPreview
 		Get
 			Return _handCursorEnabled
 		End Get
-		Set(ByVal s As Boolean)
-			_handCursorEnabled = s
+		Set(ByVal value As Boolean)
+			_handCursorEnabled = value
 			' This reloads the cursors at once instead of waiting for Load.
 			PrintPreview_Load(Nothing, Nothing)
 		End Set
@@ -380,8 +379,8 @@ Partial Public Class AwPrintPreview
 		Get
 			Return printDocument.DocumentName
 		End Get
-		Set(ByVal s As String)
-			printDocument.DocumentName = s
+		Set(ByVal value As String)
+			printDocument.DocumentName = value
 		End Set
 	End Property
 
@@ -403,16 +402,15 @@ Partial Public Class AwPrintPreview
 		Get
 			Return _previewScale
 		End Get
-		Set(ByVal s As Single)
-			_previewScale = s
+		Set(ByVal value As Single)
+			_previewScale = value
 			' The scale is kept between the first and last steps of _scale, 0.2 to 5.0.
 			If _previewScale < _scale(0) Then
 				_previewScale = _scale(0)
 			ElseIf _scale(_scale.GetUpperBound(0)) < _previewScale Then
 				_previewScale = _scale(_scale.GetUpperBound(0))
 			End If
-			' PC_WIDTH is 100, so this shows the scale as a percentage; 1.25 shows as 125.
-			textScale.Text = Convert.ToString(_previewScale * PC_WIDTH)
+			textScale.Text = Convert.ToString(_previewScale * 100)
 			setPreviewPage()
 		End Set
 	End Property
@@ -430,13 +428,12 @@ Partial Public Class AwPrintPreview
  ' 印刷ダイアログボックスを表示し選択された印刷範囲の文書を印刷します.
  '	</desc>
 	Public Sub Print()
-		Dim printToFile As Boolean = True
-		' This holds the current page number, not a copy count. The print loop moves
-		' _currentPageNum, and this value restores the previewed page afterwards.
-		Dim saveCopies As Integer = _currentPageNum
+		' The print loop moves _currentPageNum, and this value restores the previewed page
+		' afterwards.
+		Dim displayPageNumber As Integer = _currentPageNum
 		Dim dlgPrint As New AwDlgPrint(printDocument.PrinterSettings, _pageCount, _currentPageNum)
 		If dlgPrint.ShowDialog() = DialogResult.OK Then
-			If printDocument.PrinterSettings.PrintToFile = printToFile Then
+			If printDocument.PrinterSettings.PrintToFile Then
 				Dim filePath As String = AwFileDialog.GetSaveFileName("Save", "", printDocument.DocumentName, "Print data files (*.prn)|*.prn|All files (*.*)|*.*")
 				If filePath = "" Then
 					Return
@@ -461,7 +458,7 @@ Partial Public Class AwPrintPreview
 			Catch exp As Exception
 				MessageBox.Show(exp.Message, "Confirmation", MessageBoxButtons.OK, MessageBoxIcon.Warning)
 			End Try
-			_currentPageNum = saveCopies
+			_currentPageNum = displayPageNumber
 			PageRefresh()
 			System.Windows.Forms.Cursor.Current = Cursors.Default
 		End If
@@ -526,11 +523,10 @@ Partial Public Class AwPrintPreview
  ' マウス・ホイールを回転させた時に発生します.
  '	</desc>
 	Protected Overrides Sub OnMouseWheel(ByVal e As MouseEventArgs)
-		Dim hScrollBarMousePointed As Boolean = True
 		Dim scrollPos As Single
 		' The wheel scrolls horizontally only while the pointer is over the horizontal bar;
 		' MouseEnter and MouseLeave keep this flag.
-		If _hsbWheelScroll = hScrollBarMousePointed Then
+		If _hsbWheelScroll Then
 			' One wheel notch is a delta of 120 and moves one SmallChange (20 px). Wheeling up
 			' gives a positive delta and scrolls toward the top.
 			scrollPos = hScrollBar.Value - (hScrollBar.SmallChange * (e.Delta / 120.0F))
@@ -821,7 +817,6 @@ Partial Public Class AwPrintPreview
 			Return
 		End If
 		Dim visibleWidth As Single = panelBase.Width - vScrollBar.Width
-		Dim sw As Single = picturePage.Width + _edgeSize * 2 + 4
 		Try
 			' Valid values run from Minimum to Maximum minus the visible width. Anything outside
 			' is clamped to the nearer end. Left is _edgeSize minus the value, so value 0 leaves a
@@ -848,7 +843,6 @@ Partial Public Class AwPrintPreview
 			Return
 		End If
 		Dim visibleHeight As Single = panelBase.Height - hScrollBar.Height
-		Dim sh As Single = picturePage.Height + _edgeSize * 2 + 4
 		Try
 			If vScrollBar.Minimum <= newValue AndAlso newValue <= vScrollBar.Maximum - visibleHeight Then
 				vScrollBar.Value = newValue
@@ -871,9 +865,8 @@ Partial Public Class AwPrintPreview
  ' フォームが初めて表示される前に発生します.
  '	</desc>
 	Private Sub PrintPreview_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-		Dim handCursorEnabled As Boolean = True
 		Try
-			If _handCursorEnabled = handCursorEnabled Then
+			If _handCursorEnabled Then
 				' Cursors come from manifest resources with the names set in the constructor. Any
 				' failure falls back to the default cursor.
 				_handCursor1 = New Cursor(_asm.GetManifestResourceStream(_hand_cur_name_1))
@@ -953,7 +946,7 @@ Partial Public Class AwPrintPreview
 					i = 0
 				End If
 				_previewScale = _scale(i)
-				textScale.Text = Convert.ToString(_previewScale * PC_WIDTH)
+				textScale.Text = Convert.ToString(_previewScale * 100)
 				setPreviewPage()
 		End Select
 		textDummy.Focus()
@@ -983,7 +976,7 @@ Partial Public Class AwPrintPreview
 					i = _scale.GetUpperBound(0)
 				End If
 				_previewScale = _scale(i)
-				textScale.Text = Convert.ToString(_previewScale * PC_WIDTH)
+				textScale.Text = Convert.ToString(_previewScale * 100)
 				setPreviewPage()
 			Case PRINT_BTN
 				Print()
@@ -1020,7 +1013,6 @@ Partial Public Class AwPrintPreview
  ' 印刷ページの描画を開始するときに発生します.
  '	</desc>
 	Private Sub printDocument_PrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs) Handles printDocument.PrintPage
-		Dim handleIt As Boolean = True
 		Dim prnData As New PrinterData(printDocument.PrinterSettings.PrinterName)
 		Dim startPage As Integer = 1
 		Dim endPage As Integer = _pageCount
@@ -1058,13 +1050,13 @@ Partial Public Class AwPrintPreview
 		m.Scale(1.0F, 1.0F)
 		e.Graphics.MultiplyTransform(m, MatrixOrder.Append)
 		m.Dispose()
-		' handleIt is True here and False in the preview, so handlers can tell printing from
+		' IsPrinter is True here and False in the preview, so handlers can tell printing from
 		' screen drawing. Exceptions from handlers are not caught here, unlike in the preview.
-		RaiseEvent CurrentPageChanged(Me, New AwGraphicsEventArgs(e.Graphics, handleIt, _currentPageNum))
+		RaiseEvent CurrentPageChanged(Me, New AwGraphicsEventArgs(e.Graphics, True, _currentPageNum))
 		' Collated order runs the whole range once per copy; uncollated repeats each page before
 		' moving on. Example: pages 2-3 with 2 copies give 2,3,2,3 collated and 2,2,3,3
 		' uncollated.
-		If _collate = handleIt Then
+		If _collate Then
 			If _currentPageNum < endPage Then
 				_currentPageNum += 1
 				e.HasMorePages = True
@@ -1099,10 +1091,8 @@ Partial Public Class AwPrintPreview
  ' イベントを割り当てる.
  '	</desc>
 	Private Sub textDummy_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles textDummy.KeyDown
-		Dim pageExisting As Boolean = True
-
 		' Shortcuts act only with Ctrl held and at least one page.
-		If 0 < _pageCount AndAlso e.Control = pageExisting Then
+		If 0 < _pageCount AndAlso e.Control Then
 			Select Case e.KeyCode
 				Case Keys.Home
 					toolBar1_ButtonClick(Nothing, New ToolBarButtonClickEventArgs(toolBar1.Buttons(FIRST_BTN)))
@@ -1129,9 +1119,7 @@ Partial Public Class AwPrintPreview
  ' KeyPressイベントで制御する必要がある.
  '	</desc>
 	Private Sub textDummy_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles textDummy.KeyPress
-		Dim cancel As Boolean = True
-
-		If _keyCancelRequested = cancel Then
+		If _keyCancelRequested Then
 			e.Handled = True
 			_keyCancelRequested = False
 		End If
@@ -1155,8 +1143,7 @@ Partial Public Class AwPrintPreview
  ' キーが押された時に発生します.
  '	</desc>
 	Private Sub textPageNum_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles textPageNum.KeyPress
-		Dim cancel As Boolean = True
-		If _keyCancelRequested = cancel Then
+		If _keyCancelRequested Then
 			e.Handled = True
 			_keyCancelRequested = False
 		End If
@@ -1193,8 +1180,7 @@ Partial Public Class AwPrintPreview
  ' キーが押された時に発生します.
  '	</desc>
 	Private Sub textScale_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles textScale.KeyPress
-		Dim cancel As Boolean = True
-		If _keyCancelRequested = cancel Then
+		If _keyCancelRequested Then
 			e.Handled = True
 			_keyCancelRequested = False
 		End If
@@ -1208,7 +1194,7 @@ Partial Public Class AwPrintPreview
 			' This is the inverse of the percentage display: 150 becomes 1.5. Text that fails to
 			' convert leaves the old scale in place. The PreviewScale setter below then clamps the
 			' value and redraws.
-			_previewScale = Convert.ToSingle(textScale.Text) / PC_WIDTH
+			_previewScale = Convert.ToSingle(textScale.Text) / 100
 		Catch
 		End Try
 		Me.PreviewScale = _previewScale
@@ -1276,9 +1262,8 @@ Partial Public Class AwPrintPreview
  ' マウスポインタの移動時に発生します.
  '	</desc>
 	Private Sub picturePage_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles picturePage.MouseMove
-		Dim scrollbarEnabled As Boolean = True
 		If e.Button = MouseButtons.Left Then
-			If hScrollBar.Enabled = scrollbarEnabled Then
+			If hScrollBar.Enabled Then
 				' e.X is measured inside picturePage, which moves by the same amount as the
 				' scroll. The point grabbed at mouse down therefore stays under the pointer, and
 				' _mouseDownX never needs to be reset during the drag. Example: down at 100,
@@ -1287,7 +1272,7 @@ Partial Public Class AwPrintPreview
 				scrollHorizontal(hScrollBar.Value + (_mouseDownX - e.X))
 				_hScrollPos = CSng(hScrollBar.Value) / CSng(hScrollBar.Maximum - hScrollBar.LargeChange)
 			End If
-			If vScrollBar.Enabled = scrollbarEnabled Then
+			If vScrollBar.Enabled Then
 				scrollVertical(vScrollBar.Value + (_mouseDownY - e.Y))
 				_vScrollPos = CSng(vScrollBar.Value) / CSng(vScrollBar.Maximum - vScrollBar.LargeChange)
 			End If
