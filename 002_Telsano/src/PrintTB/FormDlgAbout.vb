@@ -46,24 +46,24 @@ Namespace PrintTB
         Private Sub FormDlgAbout_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
             pictureAppIcon.Image = getAppIconImage()
             Dim a As Assembly = Assembly.GetExecutingAssembly()
-            Dim productTitleAttribute As AssemblyProductAttribute = CType( _
+            Dim productAttribute As AssemblyProductAttribute = CType( _
                 Attribute.GetCustomAttribute( _
                     a, GetType(AssemblyProductAttribute)), AssemblyProductAttribute)
-            Dim companyAttrbute As AssemblyCompanyAttribute = CType( _
+            Dim companyAttribute As AssemblyCompanyAttribute = CType( _
                 Attribute.GetCustomAttribute(a, GetType(AssemblyCompanyAttribute)), _
                     AssemblyCompanyAttribute)
-            Dim copyrightAttrbute As AssemblyCopyrightAttribute = CType( _
+            Dim copyrightAttribute As AssemblyCopyrightAttribute = CType( _
                 Attribute.GetCustomAttribute(a, GetType(AssemblyCopyrightAttribute)), _
                     AssemblyCopyrightAttribute)
 
-            Me.labelProduct.Text = productTitleAttribute.Product
+            Me.labelProduct.Text = productAttribute.Product
             Me.labelEdition.Text = AppValue.EditionName
 
             Dim appVersion As Version = a.GetName().Version
             Me.labelVersion.Text = appVersion.Major.ToString() & "." & appVersion.Minor.ToString() & " ( " & appVersion.ToString() & " )"
 
-            Me.labelCompany.Text = companyAttrbute.Company
-            Me.labelCopyright.Text = copyrightAttrbute.Copyright
+            Me.labelCompany.Text = companyAttribute.Company
+            Me.labelCopyright.Text = copyrightAttribute.Copyright
 
             Me.labelInfo1.Text = "You can buy source codes of this software."
             Me.labelInfo2.Text = "Please see web site for further details."

@@ -68,7 +68,7 @@ Public Class AwFileDialog
 
         Dim openFileDialog1 As New OpenFileDialog()
         ' Stays Nothing when the user cancels or the dialog throws; check before indexing.
-        Dim _str() As String = Nothing
+        Dim fileNames() As String = Nothing
 
         If Not (title = "") Then
             openFileDialog1.Title = title
@@ -94,7 +94,7 @@ Public Class AwFileDialog
             End If
 
             If dr = System.Windows.Forms.DialogResult.OK Then
-                _str = openFileDialog1.FileNames()
+                fileNames = openFileDialog1.FileNames()
             End If
         Catch ex As Exception
             ' The error is shown and swallowed, so the caller only sees Nothing.
@@ -104,7 +104,7 @@ Public Class AwFileDialog
         End Try
 
         openFileDialog1.Dispose()
-        Return _str
+        Return fileNames
     End Function  'GetOpenFileNames
 
 

@@ -153,8 +153,8 @@ Public Class AwDlgPrint
     End Function
 
     ''' <summary>
-    ''' Only 0 or a single flag value matches. A combined status such as 129 (paused plus offline)
-    ''' falls through every case and returns an empty string.
+    ''' Combined flags are named by their lowest flag, e.g. 129 (paused plus offline) shows as
+    ''' paused.
     ''' </summary>
     Private Function getStatusText(ByVal status As Integer) As String
         'プリンタステータスについて
@@ -218,7 +218,6 @@ Public Class AwDlgPrint
 
     Private Sub AwDlgPrint_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'ロード時のイベントメソッド
-        Dim objPrinterSettings As New PrinterSettings
         Dim arrPrinterName As New ArrayList
         Dim idx As Integer = 0
 

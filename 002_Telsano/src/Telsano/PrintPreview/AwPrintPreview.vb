@@ -112,7 +112,7 @@ Namespace Telsano.PrintPreview
 		End Sub
 
 
-#Region "Propperty"
+#Region "Property"
 
 		' This property sets the paper kind(A4, A5, B5, ...).
 		<Category("Paper"), _
@@ -279,9 +279,7 @@ Namespace Telsano.PrintPreview
 						_previewScale = _scale(_scale.GetUpperBound(0))
 					End If
 				End If
-				' PC_WIDTH is 100 and serves as the percent factor here, so a scale of 1.25 shows
-				' as 125.
-				textScale.Text = Convert.ToString(_previewScale * PC_WIDTH)
+				textScale.Text = Convert.ToString(_previewScale * 100)
 				setPreviewPage()
 			End Set
 		End Property
@@ -478,13 +476,7 @@ Namespace Telsano.PrintPreview
 
 		' This function exists for set the reset value. 
 		Private Function ShouldSerializePaperKind() As Boolean
-			Dim ret As Boolean
-			If _paperKind <> AwPaperKind.A4 Then
-				ret = True
-			Else
-				ret = False
-			End If
-			Return ret
+			Return _paperKind <> AwPaperKind.A4
 		End Function
 
 
@@ -496,13 +488,7 @@ Namespace Telsano.PrintPreview
 
 		' This function exists for set the reset value. 
 		Private Function ShouldSerializePaperOrientation() As Boolean
-			Dim ret As Boolean
-			If _orientation <> Orientation.Vertical Then
-				ret = True
-			Else
-				ret = False
-			End If
-			Return ret
+			Return _orientation <> Orientation.Vertical
 		End Function
 
 
@@ -514,20 +500,14 @@ Namespace Telsano.PrintPreview
 
 		' This function exists for set the reset value. 
 		Private Function ShouldSerializePaperSize() As Boolean
-			Dim ret As Boolean
-			' 210 x 297 is the A4 default, so only other sizes are written by the designer.
-			If _paperSize.Width = 210 AndAlso _paperSize.Height = 297 Then
-				ret = False
-			Else
-				ret = True
-			End If
-			Return ret
+			' A4 is the default, so only other sizes are written by the designer.
+			Return Not (_paperSize.Width = A4_WIDTH AndAlso _paperSize.Height = A4_HEIGHT)
 		End Function
 
 
 		' This method exists for set the reset value. 
 		Private Sub ResetPaperSize()
-			_paperSize = New AwPaperSizeF(210, 297)
+			_paperSize = New AwPaperSizeF(A4_WIDTH, A4_HEIGHT)
 		End Sub
 
 #End Region
@@ -765,7 +745,6 @@ Namespace Telsano.PrintPreview
 			End If
 
 			Dim pw As Single = panelBase.Width - vScrollBar.Width
-			Dim bw As Single = picturePage.Width + _edgeSize * 2 + 4
 
 			Try
 				If hScrollBar.Minimum <= newValue AndAlso _
@@ -802,7 +781,6 @@ Namespace Telsano.PrintPreview
 			End If
 
 			Dim ph As Single = panelBase.Height - hScrollBar.Height
-			Dim bh As Single = picturePage.Height + _edgeSize * 2 + 4
 
 			Try
 				If vScrollBar.Minimum <= newValue AndAlso _
@@ -916,7 +894,7 @@ Namespace Telsano.PrintPreview
 				idx = 0
 			End If
 			_previewScale = _scale(idx)
-			textScale.Text = Convert.ToString(_previewScale * PC_WIDTH)
+			textScale.Text = Convert.ToString(_previewScale * 100)
 
 			setPreviewPage()
 			textDummy.Focus()
@@ -945,7 +923,7 @@ Namespace Telsano.PrintPreview
 				idx = _scale.GetUpperBound(0)
 			End If
 			_previewScale = _scale(idx)
-			textScale.Text = Convert.ToString(_previewScale * PC_WIDTH)
+			textScale.Text = Convert.ToString(_previewScale * 100)
 
 			setPreviewPage()
 			textDummy.Focus()
@@ -1186,7 +1164,7 @@ Namespace Telsano.PrintPreview
 				' Text that is not a number leaves the scale unchanged. The PreviewScale setter
 				' then clamps the value and rewrites the text, so "900" becomes 500 and "30" stays
 				' 30 even though it is between steps.
-				_previewScale = Convert.ToSingle(textScale.Text) / PC_WIDTH
+				_previewScale = Convert.ToSingle(textScale.Text) / 100
 			Catch
 				'nothing to do
 			End Try
@@ -1301,7 +1279,7 @@ Namespace Telsano.PrintPreview
 					Case AwScale.Millimeter
 						Return srcValue
 					Case AwScale.Pixel
-						Return srcValue / CSng(_pixelX) * MMINCH
+						Return srcValue / _pixelX * MMINCH
 					Case Else
 						Return srcValue
 				End Select
@@ -1315,7 +1293,7 @@ Namespace Telsano.PrintPreview
 					Case AwScale.Millimeter
 						Return srcValue / MMINCH
 					Case AwScale.Pixel
-						Return srcValue / CSng(_pixelX)
+						Return srcValue / _pixelX
 					Case Else
 						Return srcValue
 				End Select
@@ -1325,9 +1303,9 @@ Namespace Telsano.PrintPreview
 			Public Function ToPixel(ByVal srcScale As AwScale, ByVal srcValue As Single) As Integer
 				Select Case srcScale
 					Case AwScale.Inch
-						Return CInt(CSng(srcValue * CSng(_pixelX)))
+						Return CInt(srcValue * _pixelX)
 					Case AwScale.Millimeter
-						Return CInt(CSng(srcValue * (CSng(_pixelX) / MMINCH)))
+						Return CInt(srcValue * (_pixelX / MMINCH))
 					Case AwScale.Pixel
 						Return CInt(srcValue)
 					Case Else
@@ -1465,7 +1443,7 @@ Namespace Telsano.PrintPreview
 
 			Public Overloads Overrides Function CanConvertFrom( _
 			 ByVal context As System.ComponentModel.ITypeDescriptorContext, _
-			 ByVal sourceType As Type) As [Boolean]
+			 ByVal sourceType As Type) As Boolean
 				If sourceType Is GetType(String) Then
 					Return True
 				End If
@@ -1478,7 +1456,7 @@ Namespace Telsano.PrintPreview
 			 ByVal value As Object) As Object
 				If TypeOf value Is String Then
 					Dim str As String = CStr(value)
-					Dim retInfo As AwPaperSizeF = New AwPaperSizeF(210, 297) 'A4
+					Dim retInfo As AwPaperSizeF = New AwPaperSizeF(A4_WIDTH, A4_HEIGHT)
 
 					Dim strSplit As String()
 					' The text is "width, height" in millimetres, the form ConvertTo writes. Fewer
