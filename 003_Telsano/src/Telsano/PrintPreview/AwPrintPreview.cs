@@ -12,7 +12,7 @@ using System.Resources;
 namespace Telsano.PrintPreview
 {
 	/// <summary>
-	/// Summary of UserControl1.
+	/// Represents a print preview screen.
 	/// </summary>
 	[DefaultEvent("CurrentPageChanged")]
 	public class AwPrintPreview : System.Windows.Forms.UserControl
@@ -785,7 +785,7 @@ namespace Telsano.PrintPreview
 					_previewScale = _scale[_scale.GetUpperBound(0)];
 
 				// 変更後の値
-				this.textScale.Text = Convert.ToString(_previewScale * PC_WIDTH);
+				this.textScale.Text = Convert.ToString(_previewScale * 100);
 				// プレビュー画面の設定
 				this.setPreviewPage();
 			}
@@ -845,12 +845,12 @@ namespace Telsano.PrintPreview
 			{
 				if (this.printDocument.PrinterSettings.PrintToFile)
 				{
-					string outputPort = AwFileDialog.GetSaveFileName("Save", "", printDocument.DocumentName, "Print data files (*.prn)|*.prn|All files (*.*)|*.*");
+					string fileName = AwFileDialog.GetSaveFileName("Save", "", printDocument.DocumentName, "Print data files (*.prn)|*.prn|All files (*.*)|*.*");
 
-					if (outputPort == "")
+					if (fileName == "")
 						return;
 
-					this.printDocument.PrinterSettings.PrintFileName = outputPort;
+					this.printDocument.PrinterSettings.PrintFileName = fileName;
 				}
 
 				Cursor.Current = Cursors.WaitCursor;
@@ -962,13 +962,13 @@ namespace Telsano.PrintPreview
 			{
 				float newValue = hScrollBar.Value - (hScrollBar.SmallChange * (e.Delta / 120f));
 				this.scrollHorizontal((int)newValue);
-				_hScrollPos = (float)hScrollBar.Value / (float)(hScrollBar.Maximum - hScrollBar.LargeChange);
+				_hScrollPos = (float)hScrollBar.Value / (hScrollBar.Maximum - hScrollBar.LargeChange);
 			}
 			else
 			{
 				float newValue = vScrollBar.Value - (vScrollBar.SmallChange * (e.Delta / 120f));
 				this.scrollVertical((int)newValue);
-				_vScrollPos = (float)vScrollBar.Value / (float)(vScrollBar.Maximum - vScrollBar.LargeChange);
+				_vScrollPos = (float)vScrollBar.Value / (vScrollBar.Maximum - vScrollBar.LargeChange);
 			}
 		}
 
@@ -1449,7 +1449,7 @@ namespace Telsano.PrintPreview
 				_previewScale = _scale[index];
 
 				// 変更後の値
-				this.textScale.Text = Convert.ToString(_previewScale * PC_WIDTH);
+				this.textScale.Text = Convert.ToString(_previewScale * 100);
 				// プレビュー画面の設定
 				this.setPreviewPage();
 			}
@@ -1486,7 +1486,7 @@ namespace Telsano.PrintPreview
 				_previewScale = _scale[index];
 
 				// 変更後の値
-				this.textScale.Text = Convert.ToString(_previewScale * PC_WIDTH);
+				this.textScale.Text = Convert.ToString(_previewScale * 100);
 				// プレビュー画面の設定
 				this.setPreviewPage();
 			}
@@ -1768,7 +1768,7 @@ namespace Telsano.PrintPreview
 		{
 			try
 			{
-				this._previewScale = Convert.ToSingle(this.textScale.Text) / PC_WIDTH;
+				this._previewScale = Convert.ToSingle(this.textScale.Text) / 100;
 			}
 			catch
 			{}
@@ -1788,7 +1788,7 @@ namespace Telsano.PrintPreview
 		private void hScrollBar_Scroll(object sender, System.Windows.Forms.ScrollEventArgs e)
 		{
 			this.scrollHorizontal(e.NewValue);
-			_hScrollPos = (float)hScrollBar.Value / (float)(hScrollBar.Maximum - hScrollBar.LargeChange);
+			_hScrollPos = (float)hScrollBar.Value / (hScrollBar.Maximum - hScrollBar.LargeChange);
 		}
 
 		/// <summary>
@@ -1819,7 +1819,7 @@ namespace Telsano.PrintPreview
 		private void vScrollBar_Scroll(object sender, System.Windows.Forms.ScrollEventArgs e)
 		{
 			this.scrollVertical(e.NewValue);
-			_vScrollPos = (float)vScrollBar.Value / (float)(vScrollBar.Maximum - vScrollBar.LargeChange);
+			_vScrollPos = (float)vScrollBar.Value / (vScrollBar.Maximum - vScrollBar.LargeChange);
 		}
 		#endregion
 
@@ -1875,12 +1875,12 @@ namespace Telsano.PrintPreview
 				if (this.hScrollBar.Enabled == true)
 				{
 					this.scrollHorizontal(this.hScrollBar.Value + (this._mouseDownX - e.X));
-					_hScrollPos = (float)hScrollBar.Value / (float)(hScrollBar.Maximum - hScrollBar.LargeChange);
+					_hScrollPos = (float)hScrollBar.Value / (hScrollBar.Maximum - hScrollBar.LargeChange);
 				}
 				if (this.vScrollBar.Enabled == true)
 				{
 					this.scrollVertical(this.vScrollBar.Value + (this._mouseDownY - e.Y));
-					_vScrollPos = (float)vScrollBar.Value / (float)(vScrollBar.Maximum - vScrollBar.LargeChange);
+					_vScrollPos = (float)vScrollBar.Value / (vScrollBar.Maximum - vScrollBar.LargeChange);
 				}
 			}
 		}
@@ -1942,17 +1942,14 @@ namespace Telsano.PrintPreview
 			/// <returns>Value in millimer</returns>
 			public float ToMillimeter(AwScale srcScale, float srcValue)
 			{
-				AwScale scale = new AwScale();
-				scale = srcScale;
-
-				switch(scale)
+				switch(srcScale)
 				{
 					case AwScale.Inch:
 						return srcValue * MMINCH;
 					case AwScale.Millimeter:
 						return srcValue;
 					case AwScale.Pixel:
-						return (srcValue / (float)_pixelX) * MMINCH;
+						return (srcValue / _pixelX) * MMINCH;
 					default:
 						return srcValue;
 				}
@@ -1966,17 +1963,14 @@ namespace Telsano.PrintPreview
 			/// <returns>Value in inch</returns>
 			public float ToInch(AwScale srcScale, float srcValue)
 			{
-				AwScale scale = new AwScale();
-				scale = srcScale;
-
-				switch(scale)
+				switch(srcScale)
 				{
 					case AwScale.Inch:
 						return srcValue;
 					case AwScale.Millimeter:
 						return srcValue / MMINCH;
 					case AwScale.Pixel:
-						return srcValue / (float)_pixelX;
+						return srcValue / _pixelX;
 					default:
 						return srcValue;
 				}
@@ -1990,15 +1984,12 @@ namespace Telsano.PrintPreview
 			/// <returns>Value in pixel</returns>
 			public int ToPixel(AwScale srcScale, float srcValue)
 			{
-				AwScale scale = new AwScale();
-				scale = srcScale;
-
-				switch(scale)
+				switch(srcScale)
 				{
 					case AwScale.Inch:
-						return (int)(srcValue * (float)_pixelX);
+						return (int)(srcValue * _pixelX);
 					case AwScale.Millimeter:
-						return (int)(srcValue * ((float)_pixelX / MMINCH));
+						return (int)(srcValue * (_pixelX / MMINCH));
 					case AwScale.Pixel:
 						return (int)srcValue;
 					default:
@@ -2187,14 +2178,14 @@ namespace Telsano.PrintPreview
 					string text = (string)value;
 
 					// 値を分解
-					string[] s = text.Split(new char[] {','});
+					string[] values = text.Split(new char[] {','});
 
-					AwPaperSizeF value2 = new AwPaperSizeF(Telsano.PrintPreview.AwPrintPreview.A4_WIDTH, Telsano.PrintPreview.AwPrintPreview.A4_HEIGHT);
+					AwPaperSizeF paperSize = new AwPaperSizeF(Telsano.PrintPreview.AwPrintPreview.A4_WIDTH, Telsano.PrintPreview.AwPrintPreview.A4_HEIGHT);
 
-					value2.Width = float.Parse(s[0].Trim(), System.Globalization.CultureInfo.InvariantCulture);
-					value2.Height = float.Parse(s[1].Trim(), System.Globalization.CultureInfo.InvariantCulture);
+					paperSize.Width = float.Parse(values[0].Trim(), System.Globalization.CultureInfo.InvariantCulture);
+					paperSize.Height = float.Parse(values[1].Trim(), System.Globalization.CultureInfo.InvariantCulture);
 
-					return value2;
+					return paperSize;
 				}
 				
 				return base.ConvertFrom(context, culture, value);
@@ -2212,9 +2203,9 @@ namespace Telsano.PrintPreview
 			{
 				if (destinationType == typeof(string))
 				{
-					AwPaperSizeF value2 = (AwPaperSizeF)value;
+					AwPaperSizeF paperSize = (AwPaperSizeF)value;
 					
-					return value2.Width.ToString(System.Globalization.CultureInfo.InvariantCulture) + ", " + value2.Height.ToString(System.Globalization.CultureInfo.InvariantCulture);
+					return paperSize.Width.ToString(System.Globalization.CultureInfo.InvariantCulture) + ", " + paperSize.Height.ToString(System.Globalization.CultureInfo.InvariantCulture);
 				}
 				
 				return base.ConvertTo(context, culture, value, destinationType);

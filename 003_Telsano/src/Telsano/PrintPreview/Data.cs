@@ -45,17 +45,14 @@ namespace Telsano.PrintPreview
 		/// <returns>Value in millimer</returns>
 		public float ToMillimeter(AwScale srcScale, float srcValue)
 		{
-			AwScale scale = new AwScale();
-			scale = srcScale;
-
-			switch(scale)
+			switch(srcScale)
 			{
 				case AwScale.Inch:
 					return srcValue * MMINCH;
 				case AwScale.Millimeter:
 					return srcValue;
 				case AwScale.Pixel:
-					return (srcValue / (float)_pixelX) * MMINCH;
+					return (srcValue / _pixelX) * MMINCH;
 				default:
 					return srcValue;
 			}
@@ -69,17 +66,14 @@ namespace Telsano.PrintPreview
 		/// <returns>Value in inch</returns>
 		public float ToInch(AwScale srcScale, float srcValue)
 		{
-			AwScale scale = new AwScale();
-			scale = srcScale;
-
-			switch(scale)
+			switch(srcScale)
 			{
 				case AwScale.Inch:
 					return srcValue;
 				case AwScale.Millimeter:
 					return srcValue / MMINCH;
 				case AwScale.Pixel:
-					return srcValue / (float)_pixelX;
+					return srcValue / _pixelX;
 				default:
 					return srcValue;
 			}
@@ -93,15 +87,12 @@ namespace Telsano.PrintPreview
 		/// <returns>Value in pixel</returns>
 		public int ToPixel(AwScale srcScale, float srcValue)
 		{
-			AwScale scale = new AwScale();
-			scale = srcScale;
-
-			switch(scale)
+			switch(srcScale)
 			{
 				case AwScale.Inch:
-					return (int)(srcValue * (float)_pixelX);
+					return (int)(srcValue * _pixelX);
 				case AwScale.Millimeter:
-					return (int)(srcValue * ((float)_pixelX / MMINCH));
+					return (int)(srcValue * (_pixelX / MMINCH));
 				case AwScale.Pixel:
 					return (int)srcValue;
 				default:
