@@ -642,107 +642,107 @@ namespace Telsano.PrintPreview
 
 			switch (status & -status)
 			{
-				case (int)0:
+				case 0:
 					statusText = "Ready";
 					break;
 
-				case (int)1:
+				case 1:
 					statusText = "The printer is paused.";
 					break;
 
-				case (int)2:
+				case 2:
 					statusText = "The printer is in an error state.";
 					break;
 
-				case (int)4:
+				case 4:
 					statusText = "The printer is being deleted.";
 					break;
 
-				case (int)8:
+				case 8:
 					statusText = "Paper is jammed in the printer.";
 					break;
 
-				case (int)16:
+				case 16:
 					statusText = "The printer is out of paper.";
 					break;
 
-				case (int)32:
+				case 32:
 					statusText = "The printer is in a manual feed state.";
 					break;
 
-				case (int)64:
+				case 64:
 					statusText = "The printer has a paper problem.";
 					break;
 
-				case (int)128:
+				case 128:
 					statusText = "The printer is offline.";
 					break;
 
-				case (int)256:
+				case 256:
 					statusText = "The printer is in an active input/output state.";
 					break;
 
-				case (int)512:
+				case 512:
 					statusText = "The printer is busy.";
 					break;
 
-				case (int)1024:
+				case 1024:
 					statusText = "The printer is printing.";
 					break;
 
-				case (int)2048:
+				case 2048:
 					statusText = "The printer's output bin is full.";
 					break;
 
-				case (int)4096:
+				case 4096:
 					statusText = "The printer is not available for printing.";
 					break;
 
-				case (int)8192:
+				case 8192:
 					statusText = "The printer is waiting.";
 					break;
 
-				case (int)16384:
+				case 16384:
 					statusText = "The printer is processing a print job.";
 					break;
 
-				case (int)32768:
+				case 32768:
 					statusText = "The printer is initializing.";
 					break;
 
-				case (int)65536:
+				case 65536:
 					statusText = "The printer is warming up.";
 					break;
 
-				case (int)131072:
+				case 131072:
 					statusText = "The printer is low on toner.";
 					break;
 
-				case (int)262144:
+				case 262144:
 					statusText = "The printer is out of toner.";
 					break;
 
-				case (int)524288:
+				case 524288:
 					statusText = "The printer cannot print the current page.";
 					break;
 
-				case (int)1048576:
+				case 1048576:
 					statusText = "The printer has an error that requires the user to do something.";
 					break;
 
-				case (int)2097152:
+				case 2097152:
 					statusText = "The printer has run out of memory.";
 					break;
 
-				case (int)4194304:
+				case 4194304:
 					statusText = "The printer door is open.";
 					break;
 
-				case (int)8388608:
+				case 8388608:
 					statusText = "The printer status is unknown.";
 					break;
 
-				case (int)16777216:
+				case 16777216:
 					statusText = "The printer is in power save mode.";
 					break;
 
@@ -758,7 +758,6 @@ namespace Telsano.PrintPreview
 		/// </summary>
 		private void AwDlgPrint_Load(object sender, System.EventArgs e)
 		{
-			PrinterSettings ps = new PrinterSettings();
 			ArrayList printerList = new ArrayList();		// 印刷デバイスのArrayList
 			int selectedIndex = 0;
 			PrintDocument printDocument = new PrintDocument();
