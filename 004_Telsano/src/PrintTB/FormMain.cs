@@ -92,80 +92,79 @@ namespace PrintTB
         {
             SolidBrush brush = new SolidBrush(Color.Black);
             Pen pen1 = new Pen(Color.Black, 0.1f);
-            new Pen(Color.Black, 0.2f);
             Pen pen2 = new Pen(Color.Black, 0.3f);
-            StringFormat stringFormat1 = new StringFormat();
-            StringFormat stringFormat2 = new StringFormat();
-            StringFormat stringFormat3 = new StringFormat();
-            stringFormat1.Alignment = StringAlignment.Near;
-            stringFormat2.Alignment = StringAlignment.Center;
-            stringFormat3.Alignment = StringAlignment.Far;
-            stringFormat1.FormatFlags = StringFormatFlags.NoClip;
-            stringFormat2.FormatFlags = StringFormatFlags.NoClip;
-            stringFormat3.FormatFlags = StringFormatFlags.NoClip;
-            string s = e.PageNumber.ToString();
-            e.Graphics.DrawString(s, new Font("Arial", 10f), (System.Drawing.Brush)brush, new RectangleF(20f, 275f, 170f, 10f), stringFormat2);
+            StringFormat stFormatLeft = new StringFormat();
+            StringFormat stFormatCenter = new StringFormat();
+            StringFormat stFormatRight = new StringFormat();
+            stFormatLeft.Alignment = StringAlignment.Near;
+            stFormatCenter.Alignment = StringAlignment.Center;
+            stFormatRight.Alignment = StringAlignment.Far;
+            stFormatLeft.FormatFlags = StringFormatFlags.NoClip;
+            stFormatCenter.FormatFlags = StringFormatFlags.NoClip;
+            stFormatRight.FormatFlags = StringFormatFlags.NoClip;
+            string text = e.PageNumber.ToString();
+            e.Graphics.DrawString(text, new Font("Arial", 10f), brush, new RectangleF(20f, 275f, 170f, 10f), stFormatCenter);
             switch (e.PageNumber)
             {
                 case 1:
-                    s = "Print Preview Control Trial Box";
-                    e.Graphics.DrawString(s, new Font("Arial Black", 18f), (System.Drawing.Brush)brush, new RectangleF(20f, 20f, 170f, 15f), stringFormat2);
-                    s = "This is the sample software that used the Print Preview Control that was developed by Telsano. You can buy source codes ( C#2005, VB2005, C#.NET, VB.NET ) of this software.";
-                    e.Graphics.DrawString(s, new Font("Arial", 12f), (System.Drawing.Brush)brush, new RectangleF(20f, 40f, 170f, 15f), stringFormat1);
+                    text = "Print Preview Control Trial Box";
+                    e.Graphics.DrawString(text, new Font("Arial Black", 18f), brush, new RectangleF(20f, 20f, 170f, 15f), stFormatCenter);
+                    text = "This is the sample software that used the Print Preview Control that was developed by Telsano. You can buy source codes ( C#2005, VB2005, C#.NET, VB.NET ) of this software.";
+                    e.Graphics.DrawString(text, new Font("Arial", 12f), brush, new RectangleF(20f, 40f, 170f, 15f), stFormatLeft);
                     e.Graphics.DrawRectangle(pen2, 20, 60, 170, 120);
                     e.Graphics.DrawLine(pen1, 20, 90, 190, 90);
                     e.Graphics.DrawLine(pen1, 20, 120, 190, 120);
                     e.Graphics.DrawLine(pen1, 20, 150, 190, 150);
                     e.Graphics.DrawLine(pen1, 60, 60, 60, 180);
-                    s = "Page Change";
-                    e.Graphics.DrawString(s, new Font("Arial", 12f), (System.Drawing.Brush)brush, new RectangleF(24f, 65f, 40f, 10f), stringFormat1);
-                    s = "Can display any page by clicking a page move button or by entering a page number.";
-                    e.Graphics.DrawString(s, new Font("Arial", 12f), (System.Drawing.Brush)brush, new RectangleF(64f, 65f, 122f, 30f), stringFormat1);
-                    s = "Scroll";
-                    e.Graphics.DrawString(s, new Font("Arial", 12f), (System.Drawing.Brush)brush, new RectangleF(24f, 95f, 40f, 10f), stringFormat1);
-                    s = "Can scroll the position of page that is displayed in the preview screen.";
-                    e.Graphics.DrawString(s, new Font("Arial", 12f), (System.Drawing.Brush)brush, new RectangleF(64f, 95f, 122f, 30f), stringFormat1);
-                    s = "Zoom";
-                    e.Graphics.DrawString(s, new Font("Arial", 12f), (System.Drawing.Brush)brush, new RectangleF(24f, 125f, 40f, 10f), stringFormat1);
-                    s = "Can adjust the scale of page that is displayed in the preview screen by clicking a scale change button or by entering a scale value.";
-                    e.Graphics.DrawString(s, new Font("Arial", 12f), (System.Drawing.Brush)brush, new RectangleF(64f, 125f, 122f, 30f), stringFormat1);
-                    s = "Print";
-                    e.Graphics.DrawString(s, new Font("Arial", 12f), (System.Drawing.Brush)brush, new RectangleF(24f, 155f, 40f, 10f), stringFormat1);
-                    s = "Can output it to a printer. Can set up printer by the print dialog box. Can support printing of plural copies without depending on the function of a printer driver.";
-                    e.Graphics.DrawString(s, new Font("Arial", 12f), (System.Drawing.Brush)brush, new RectangleF(64f, 155f, 122f, 30f), stringFormat1);
+                    text = "Page Change";
+                    e.Graphics.DrawString(text, new Font("Arial", 12f), brush, new RectangleF(24f, 65f, 40f, 10f), stFormatLeft);
+                    text = "Can display any page by clicking a page move button or by entering a page number.";
+                    e.Graphics.DrawString(text, new Font("Arial", 12f), brush, new RectangleF(64f, 65f, 122f, 30f), stFormatLeft);
+                    text = "Scroll";
+                    e.Graphics.DrawString(text, new Font("Arial", 12f), brush, new RectangleF(24f, 95f, 40f, 10f), stFormatLeft);
+                    text = "Can scroll the position of page that is displayed in the preview screen.";
+                    e.Graphics.DrawString(text, new Font("Arial", 12f), brush, new RectangleF(64f, 95f, 122f, 30f), stFormatLeft);
+                    text = "Zoom";
+                    e.Graphics.DrawString(text, new Font("Arial", 12f), brush, new RectangleF(24f, 125f, 40f, 10f), stFormatLeft);
+                    text = "Can adjust the scale of page that is displayed in the preview screen by clicking a scale change button or by entering a scale value.";
+                    e.Graphics.DrawString(text, new Font("Arial", 12f), brush, new RectangleF(64f, 125f, 122f, 30f), stFormatLeft);
+                    text = "Print";
+                    e.Graphics.DrawString(text, new Font("Arial", 12f), brush, new RectangleF(24f, 155f, 40f, 10f), stFormatLeft);
+                    text = "Can output it to a printer. Can set up printer by the print dialog box. Can support printing of plural copies without depending on the function of a printer driver.";
+                    e.Graphics.DrawString(text, new Font("Arial", 12f), brush, new RectangleF(64f, 155f, 122f, 30f), stFormatLeft);
                     break;
                 case 2:
-                    s = "How to draw";
-                    e.Graphics.DrawString(s, new Font("Arial Black", 18f), (System.Drawing.Brush)brush, new RectangleF(20f, 20f, 170f, 15f), stringFormat2);
-                    s = "Event data of ChangeCurrentPage has the Graphics as drawing surface of a page. Can execute drawing to this drawing surface by using a method of the Graphics class of the .NETFramework.";
-                    e.Graphics.DrawString(s, new Font("Arial", 12f), (System.Drawing.Brush)brush, new RectangleF(20f, 40f, 170f, 20f), stringFormat1);
-                    s = "* Uses the DrawString method for drawing of strings.";
-                    e.Graphics.DrawString(s, new Font("Arial", 12f), (System.Drawing.Brush)brush, new RectangleF(20f, 70f, 170f, 10f), stringFormat1);
-                    s = "String";
-                    e.Graphics.DrawString(s, new Font("Arial Black", 12f), (System.Drawing.Brush)brush, new RectangleF(30f, 80f, 100f, 10f), stringFormat1);
-                    s = "* Uses the DrawLine method for drawing of lines.";
-                    e.Graphics.DrawString(s, new Font("Arial", 12f), (System.Drawing.Brush)brush, new RectangleF(20f, 100f, 170f, 10f), stringFormat1);
+                    text = "How to draw";
+                    e.Graphics.DrawString(text, new Font("Arial Black", 18f), brush, new RectangleF(20f, 20f, 170f, 15f), stFormatCenter);
+                    text = "Event data of ChangeCurrentPage has the Graphics as drawing surface of a page. Can execute drawing to this drawing surface by using a method of the Graphics class of the .NETFramework.";
+                    e.Graphics.DrawString(text, new Font("Arial", 12f), brush, new RectangleF(20f, 40f, 170f, 20f), stFormatLeft);
+                    text = "* Uses the DrawString method for drawing of strings.";
+                    e.Graphics.DrawString(text, new Font("Arial", 12f), brush, new RectangleF(20f, 70f, 170f, 10f), stFormatLeft);
+                    text = "String";
+                    e.Graphics.DrawString(text, new Font("Arial Black", 12f), brush, new RectangleF(30f, 80f, 100f, 10f), stFormatLeft);
+                    text = "* Uses the DrawLine method for drawing of lines.";
+                    e.Graphics.DrawString(text, new Font("Arial", 12f), brush, new RectangleF(20f, 100f, 170f, 10f), stFormatLeft);
                     e.Graphics.DrawLine(pen1, 30, 110, 130, 110);
-                    s = "* Uses the DrawRectangle method for drawing of rectangles.";
-                    e.Graphics.DrawString(s, new Font("Arial", 12f), (System.Drawing.Brush)brush, new RectangleF(20f, 130f, 170f, 10f), stringFormat1);
+                    text = "* Uses the DrawRectangle method for drawing of rectangles.";
+                    e.Graphics.DrawString(text, new Font("Arial", 12f), brush, new RectangleF(20f, 130f, 170f, 10f), stFormatLeft);
                     e.Graphics.DrawRectangle(pen1, 30, 140, 100, 30);
-                    s = "* Uses the DrawEllipse method for drawing of ellipse.";
-                    e.Graphics.DrawString(s, new Font("Arial", 12f), (System.Drawing.Brush)brush, new RectangleF(20f, 190f, 170f, 10f), stringFormat1);
+                    text = "* Uses the DrawEllipse method for drawing of ellipse.";
+                    e.Graphics.DrawString(text, new Font("Arial", 12f), brush, new RectangleF(20f, 190f, 170f, 10f), stFormatLeft);
                     e.Graphics.DrawEllipse(pen1, 30, 200, 100, 30);
-                    s = "In addition, can use methods that are implemented in the Graphics class of the .NET Framework.";
-                    e.Graphics.DrawString(s, new Font("Arial", 12f), (System.Drawing.Brush)brush, new RectangleF(20f, 250f, 170f, 20f), stringFormat1);
+                    text = "In addition, can use methods that are implemented in the Graphics class of the .NET Framework.";
+                    e.Graphics.DrawString(text, new Font("Arial", 12f), brush, new RectangleF(20f, 250f, 170f, 20f), stFormatLeft);
                     break;
                 case 3:
-                    s = "Please see the Readme and web site for further details of this control.";
-                    e.Graphics.DrawString(s, new Font("Arial", 12f), (System.Drawing.Brush)brush, new RectangleF(20f, 20f, 170f, 10f), stringFormat1);
+                    text = "Please see the Readme and web site for further details of this control.";
+                    e.Graphics.DrawString(text, new Font("Arial", 12f), brush, new RectangleF(20f, 20f, 170f, 10f), stFormatLeft);
                     break;
             }
             brush.Dispose();
             pen1.Dispose();
             pen2.Dispose();
-            stringFormat1.Dispose();
-            stringFormat2.Dispose();
-            stringFormat3.Dispose();
+            stFormatLeft.Dispose();
+            stFormatCenter.Dispose();
+            stFormatRight.Dispose();
         }
 
         protected override void Dispose(bool disposing)
@@ -177,7 +176,7 @@ namespace PrintTB
 
         private void InitializeComponent()
         {
-            ComponentResourceManager componentResourceManager = new ComponentResourceManager(typeof(FormMain));
+            ComponentResourceManager resources = new ComponentResourceManager(typeof(FormMain));
             this.menuStrip1 = new MenuStrip();
             this.menuFile = new ToolStripMenuItem();
             this.menuFileExit = new ToolStripMenuItem();
@@ -191,20 +190,20 @@ namespace PrintTB
             this.awPrintPreview1 = new AwPrintPreview();
             this.menuStrip1.SuspendLayout();
             this.SuspendLayout();
-            this.menuStrip1.Items.AddRange(new ToolStripItem[3]
+            this.menuStrip1.Items.AddRange(new ToolStripItem[]
         {
-          (ToolStripItem) this.menuFile,
-          (ToolStripItem) this.menuTool,
-          (ToolStripItem) this.menuHelp
+          this.menuFile,
+          this.menuTool,
+          this.menuHelp
         });
             this.menuStrip1.Location = new Point(0, 0);
             this.menuStrip1.Name = "menuStrip1";
             this.menuStrip1.Size = new Size(792, 24);
             this.menuStrip1.TabIndex = 0;
             this.menuStrip1.Text = "menuStrip1";
-            this.menuFile.DropDownItems.AddRange(new ToolStripItem[1]
+            this.menuFile.DropDownItems.AddRange(new ToolStripItem[]
         {
-          (ToolStripItem) this.menuFileExit
+          this.menuFileExit
         });
             this.menuFile.Name = "menuFile";
             this.menuFile.Size = new Size(211, 20);
@@ -213,10 +212,10 @@ namespace PrintTB
             this.menuFileExit.Size = new Size(255, 22);
             this.menuFileExit.Text = "E&xit";
             this.menuFileExit.Click += new EventHandler(menuFileExit_Click);
-            this.menuTool.DropDownItems.AddRange(new ToolStripItem[2]
+            this.menuTool.DropDownItems.AddRange(new ToolStripItem[]
         {
-          (ToolStripItem) this.menuToolDefaultCursor,
-          (ToolStripItem) this.menuToolHandCursor
+          this.menuToolDefaultCursor,
+          this.menuToolHandCursor
         });
             this.menuTool.Name = "menuTool";
             this.menuTool.Size = new Size(215, 20);
@@ -231,11 +230,11 @@ namespace PrintTB
             this.menuToolHandCursor.Size = new Size(445, 22);
             this.menuToolHandCursor.Text = "Use &Hand Cursor";
             this.menuToolHandCursor.Click += new EventHandler(menuToolHandCursor_Click);
-            this.menuHelp.DropDownItems.AddRange(new ToolStripItem[3]
+            this.menuHelp.DropDownItems.AddRange(new ToolStripItem[]
         {
-          (ToolStripItem) this.menuHelpReadme,
-          (ToolStripItem) this.menuHelpWebsite,
-          (ToolStripItem) this.menuHelpAbout
+          this.menuHelpReadme,
+          this.menuHelpWebsite,
+          this.menuHelpAbout
         });
             this.menuHelp.Name = "menuHelp";
             this.menuHelp.Size = new Size(211, 20);
@@ -263,9 +262,9 @@ namespace PrintTB
             this.awPrintPreview1.CurrentPageChanged += new AwCurrentPageChangedEventHandler(awPrintPreview1_CurrentPageChanged);
             this.AutoScaleMode = AutoScaleMode.None;
             this.ClientSize = new Size(792, 566);
-            this.Controls.Add((Control)this.awPrintPreview1);
-            this.Controls.Add((Control)this.menuStrip1);
-            this.Icon = (Icon)componentResourceManager.GetObject("$this.Icon");
+            this.Controls.Add(this.awPrintPreview1);
+            this.Controls.Add(this.menuStrip1);
+            this.Icon = (Icon)resources.GetObject("$this.Icon");
             this.MainMenuStrip = this.menuStrip1;
             this.Name = "FormMain";
             this.StartPosition = FormStartPosition.CenterScreen;
