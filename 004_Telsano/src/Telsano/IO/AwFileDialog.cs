@@ -7,7 +7,7 @@ namespace Telsano.IO
     {
         public static string GetOpenFileName(string title, string initialDirectory, string filter)
         {
-            return AwFileDialog.GetOpenFileName((IWin32Window)null, title, initialDirectory, filter);
+            return AwFileDialog.GetOpenFileName(null, title, initialDirectory, filter);
         }
 
         public static string GetOpenFileName(IWin32Window owner, string title, string initialDirectory, string filter)
@@ -37,12 +37,12 @@ namespace Telsano.IO
 
         public static string[] GetOpenFileNames(string title, string initialDirectory, string filter)
         {
-            return AwFileDialog.GetOpenFileNames((IWin32Window)null, title, initialDirectory, filter);
+            return AwFileDialog.GetOpenFileNames(null, title, initialDirectory, filter);
         }
 
         public static string[] GetOpenFileNames(IWin32Window owner, string title, string initialDirectory, string filter)
         {
-            string[] fileNames = (string[])null;
+            string[] fileNames = null;
             OpenFileDialog openFileDialog = new OpenFileDialog();
             if (title != "")
                 openFileDialog.Title = title;
@@ -75,7 +75,7 @@ namespace Telsano.IO
 
         public static string GetSaveFileName(string title, string initialDirectory, string fileName, string filter)
         {
-            return AwFileDialog.GetSaveFileName((IWin32Window)null, title, initialDirectory, fileName, filter);
+            return AwFileDialog.GetSaveFileName(null, title, initialDirectory, fileName, filter);
         }
 
         public static string GetSaveFileName(IWin32Window owner, string title, string initialDirectory, string fileName, string filter)

@@ -197,8 +197,7 @@ namespace Telsano.PrintPreview
 
 		private void AwDlgPrint_Load(object sender, System.EventArgs e)
 		{
-			PrinterSettings printSettings = new PrinterSettings();
-			System.Collections.ArrayList sl = new System.Collections.ArrayList();
+			System.Collections.ArrayList printerList = new System.Collections.ArrayList();
 			int  selectedIndex = 0;
 
 			PrintDocument pdDef = new PrintDocument();
@@ -207,13 +206,13 @@ namespace Telsano.PrintPreview
 
 			foreach(string s in System.Drawing.Printing.PrinterSettings.InstalledPrinters)
 			{
-				sl.Add(s);
+				printerList.Add(s);
 			}
 
-			sl.Sort();
-			for(int i=0; i < sl.Count; i++)
+			printerList.Sort();
+			for(int i=0; i < printerList.Count; i++)
 			{
-				string s = sl[i].ToString();
+				string s = printerList[i].ToString();
 				this.comboPrinterName.Items.Add(s);
 
 				if(s == defaultPrinterName) 
@@ -222,7 +221,7 @@ namespace Telsano.PrintPreview
 				}
 			}
 
-			if(sl.Count == 0)
+			if(printerList.Count == 0)
 			{
 				this.buttonProperty.Enabled = false;
                 this.buttonOk.Enabled       = false;
@@ -239,7 +238,7 @@ namespace Telsano.PrintPreview
 			}
 			catch
 			{
-				if(sl.Count > 0)
+				if(printerList.Count > 0)
 					this.comboPrinterName.SelectedIndex = selectedIndex;
 			}
 		}
@@ -277,7 +276,7 @@ namespace Telsano.PrintPreview
 			// Validation Error
 			if(isError)
 			{
-                string message = ("Inputted value is not right.    ");
+                string message = "Inputted value is not right.    ";
 				MessageBox.Show(message, "Confirmation", MessageBoxButtons.OK, MessageBoxIcon.Exclamation);
 				e.Cancel = true;
 				return;
@@ -371,7 +370,7 @@ namespace Telsano.PrintPreview
 
 		private void numericCopies_ValueChanged(object sender, System.EventArgs e)
 		{
-			if(new decimal(1) < this.numericCopies.Value)
+			if(1 < this.numericCopies.Value)
 			{
 				this.checkCollate.Enabled = true;
 			}
