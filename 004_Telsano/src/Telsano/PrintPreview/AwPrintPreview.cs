@@ -621,15 +621,15 @@ namespace Telsano.PrintPreview
 			set
 			{
 				this._pageCount = value;
-				bool b = (0 < this._pageCount) ? true : false;
-				this.picturePage.Visible = b;
-				this.toolStrip1.Enabled = b;
-				this.vScrollBar.Enabled = b;
-				this.hScrollBar.Enabled = b;
-				this.textPageNum.Visible = b;
-				this.labelPageCount.Visible = b;
-				this.textScale.Visible = b;
-				this.labelPercent.Visible = b;
+				bool isVisible = 0 < this._pageCount;
+				this.picturePage.Visible = isVisible;
+				this.toolStrip1.Enabled = isVisible;
+				this.vScrollBar.Enabled = isVisible;
+				this.hScrollBar.Enabled = isVisible;
+				this.textPageNum.Visible = isVisible;
+				this.labelPageCount.Visible = isVisible;
+				this.textScale.Visible = isVisible;
+				this.labelPercent.Visible = isVisible;
 				this.labelPageCount.Text = this._pageCount.ToString();
 				this.textPageNum.Text = this._currentPageNum.ToString();
 			}
@@ -752,7 +752,7 @@ namespace Telsano.PrintPreview
 				{
 					this._previewScale = this._scale[this._scale.GetUpperBound(0)];
 				}
-				this.textScale.Text = Convert.ToString(this._previewScale * PC_WIDTH);
+				this.textScale.Text = Convert.ToString(this._previewScale * 100);
 				this.setPreviewPage();
 			}
 		}
@@ -917,7 +917,7 @@ namespace Telsano.PrintPreview
 		/// <returns>If return serialization then true.</returns>
 		private bool ShouldSerializePaperKind()
 		{
-			return this._paperKind != AwPaperKind.A4 ? true : false;
+			return this._paperKind != AwPaperKind.A4;
 		}
 
 		/// <summary>
@@ -934,7 +934,7 @@ namespace Telsano.PrintPreview
 		/// <returns>If return serialization then true.</returns>
 		private bool ShouldSerializePaperOrientation()
 		{
-			return this._orientation != Orientation.Vertical ? true : false;
+			return this._orientation != Orientation.Vertical;
 		}
 
 		/// <summary>
@@ -951,7 +951,7 @@ namespace Telsano.PrintPreview
 		/// <returns>If return serialization then true.</returns>
 		private bool ShouldSerializePaperSize()
 		{
-			return this._paperSize.Width != A4_WIDTH || this._paperSize.Height != A4_HEIGHT ? true : false;
+			return this._paperSize.Width != A4_WIDTH || this._paperSize.Height != A4_HEIGHT;
 		}
 
 		private void ResetPaperSize()
@@ -1138,8 +1138,8 @@ namespace Telsano.PrintPreview
 			// It displays if the paper of specified size was not found.
 			if (found == false)
 			{
-				string s1= "The paper of specified size was not found.    ";
-				MessageBox.Show(s1, "Confirmation", MessageBoxButtons.OK, MessageBoxIcon.Warning);
+				string message = "The paper of specified size was not found.    ";
+				MessageBox.Show(message, "Confirmation", MessageBoxButtons.OK, MessageBoxIcon.Warning);
 			}
 
 			if (this._orientation == Orientation.Vertical)
@@ -1434,7 +1434,7 @@ namespace Telsano.PrintPreview
 				k = 0;
 			}
 			this._previewScale = this._scale[k];
-			this.textScale.Text = Convert.ToString(this._previewScale * PC_WIDTH);
+			this.textScale.Text = Convert.ToString(this._previewScale * 100);
 			this.setPreviewPage();
 			this.textDummy.Focus();
 		}
@@ -1465,7 +1465,7 @@ namespace Telsano.PrintPreview
 				k = this._scale.GetUpperBound(0);
 			}
 			this._previewScale = this._scale[k];
-			this.textScale.Text = Convert.ToString(this._previewScale * PC_WIDTH);
+			this.textScale.Text = Convert.ToString(this._previewScale * 100);
 			this.setPreviewPage();
 			this.textDummy.Focus();
 		}
@@ -1757,7 +1757,7 @@ namespace Telsano.PrintPreview
 		{
 			try
 			{
-				this._previewScale = Convert.ToSingle(this.textScale.Text) / PC_WIDTH;
+				this._previewScale = Convert.ToSingle(this.textScale.Text) / 100;
 			}
 			catch
 			{
